@@ -121,6 +121,8 @@ Public Module modBaseConstant
         ROUND = 5   ' 四捨五入
         CEIL = 1    ' 切り上げ
         FLOOR = 3   ' 切り捨て
+        ROUND_UP = CEIL
+        ROUND_DOWN = FLOOR
     End Enum
 
     ' コードの桁数
@@ -158,5 +160,7 @@ Public Module modBaseConstant
         MATERIAL = 41  ' 材料費マスタ番号
         ID_CD = 43
         INDUSTRY = 44
+        SUPPLIER = TRADE : KIND = CODE : ADDRESS = ID_CD
+        Mst004_Client = TRADE : Mst011_Shop = COMPANY : Mst043_Address = ID_CD
     End Enum
 End Module

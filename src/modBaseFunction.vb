@@ -133,6 +133,25 @@ Module modBaseFunction
     End Function
 
     ''' <summary>
+    ''' Empties the inputs under objArgs, nested ones too: text, date, number, mask and combo
+    ''' fields, the labels that carry a Tag (data, not captions), and grids, to no rows.
+    ''' </summary>
+    Public Function G_fncClearControl(ByVal objArgs As Control) As Boolean
+        For Each c As Control In objArgs.Controls
+            Select Case True
+                Case TypeOf c Is ISJ.Win.Controls.SheetEx : CType(c, ISJ.Win.Controls.SheetEx).MaxRows = 0
+                Case TypeOf c Is ISJ.Win.Controls.DateEx : CType(c, ISJ.Win.Controls.DateEx).Value = Nothing
+                Case TypeOf c Is ISJ.Win.Controls.NumberEx : CType(c, ISJ.Win.Controls.NumberEx).Value = Nothing
+                Case TypeOf c Is ISJ.Win.Controls.ComboEx : CType(c, ISJ.Win.Controls.ComboEx).SelectedIndex = -1 : c.Text = ""
+                Case TypeOf c Is ISJ.Win.Controls.EditEx, TypeOf c Is ISJ.Win.Controls.MaskEx : c.Text = ""
+                Case TypeOf c Is ISJ.Win.Controls.LabelEx : If c.Tag & "" <> "" Then c.Text = ""
+                Case c.HasChildren : G_fncClearControl(c)
+            End Select
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Applies one of five input modes to an InputMan control through late binding. objArgs must
     ''' expose Enabled, ReadOnly, BackColor, ForeColor, DisabledBackColor and DisabledForeColor. A
     ''' bytKind outside 0 to 4 leaves the control unchanged and still returns True.
