@@ -13,7 +13,7 @@ Imports System.Data.Common
 Imports System.Text
 
 Partial Public Class frmREG091
-    Inherits TORVAVIK.Win.Form.frmBase
+    Inherits frmBase
 
 #Region " 列挙体 "
 

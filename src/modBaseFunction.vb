@@ -2275,6 +2275,14 @@ Module modBaseFunction
     End Function
 
     ''' <summary>
+    ''' Shows an error by its message code (E0001, the one code in use): the screen's name, the
+    ''' code's text and the error message, as the handlers that spell it out by hand.
+    ''' </summary>
+    Public Function G_fncMsgBox(ByVal strMsgCd As String, ByVal strFormName As String, ByVal strMessage As String) As MsgBoxResult
+        Return G_fncMsgBox(strFormName & G_MSG_CD_E0001 & strMessage, vbCritical, My.Application.Info.Title)
+    End Function
+
+    ''' <summary>
     ''' Jet cannot compact a file into itself. The database is compacted into BraleVio.dat.tmp,
     ''' which is then copied back over BraleVio.dat. Both names resolve against the current
     ''' directory. Compaction needs exclusive access, so every connection to the file must be closed

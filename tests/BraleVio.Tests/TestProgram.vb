@@ -1,4 +1,5 @@
 Imports System.Collections.ObjectModel
+Imports System.Linq
 Imports System.Reflection
 Imports Microsoft.VisualBasic.ApplicationServices
 Imports Mono.Data.Sqlite
@@ -19,6 +20,8 @@ Friend Module TestProgram
             End Using
         End Using
         Environment.CurrentDirectory = strDir
+        Messages.Clear()
+        P_subAnswerMessages()
         Dim app As New Global.BraleVio.My.MyApplication
         P_subRaise(app, "OnStartup", New StartupEventArgs(New ReadOnlyCollection(Of String)(New String() {})))
         Return app
@@ -30,6 +33,42 @@ Friend Module TestProgram
 
     Private Sub P_subRaise(ByVal app As Global.BraleVio.My.MyApplication, ByVal strMethod As String, ByVal ParamArray args() As Object)
         GetType(WindowsFormsApplicationBase).GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(app, args)
+    End Sub
+
+    ''' <summary>The texts of the message boxes the program showed, each answered with Answer.</summary>
+    Friend ReadOnly Messages As New List(Of String)
+    Friend Answer As DialogResult = DialogResult.Yes
+
+    Private Sub P_subAnswerMessages()
+        Dim tmr As New Timer With {.Interval = 40}
+        AddHandler tmr.Tick, Sub()
+                                 For Each frm As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                     If Not frm.GetType().Name = "MessageBoxForm" OrElse Not frm.Visible Then Continue For
+                                     Messages.Add(CStr(P_fncField(frm, "msgbox_text")))
+                                     Dim buttons() As Button = P_fncField(frm, "buttons")
+                                     Dim btn As Button = buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso b.DialogResult = Answer)
+                                     If btn Is Nothing Then btn = buttons.First(Function(b) b IsNot Nothing)
+                                     btn.PerformClick()
+                                 Next
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    Private Function P_fncField(ByVal obj As Object, ByVal strName As String) As Object
+        Return obj.GetType().GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(obj)
+    End Function
+
+    ''' <summary>Runs action on the first visible form of type T once it shows (a modal one included).</summary>
+    Friend Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 40}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frm As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
+                                 If frm Is Nothing Then Return
+                                 tmr.Stop()
+                                 tmr.Dispose()
+                                 action(frm)
+                             End Sub
+        tmr.Start()
     End Sub
 
     ''' <summary>Runs a query on the program's database and returns the first value.</summary>
