@@ -21,6 +21,12 @@ Public Class frmREG090
         Dim mnuFile As New ToolStripMenuItem("ファイル(&F)")
         mnuFile.DropDownItems.Add("終了(&X)", Nothing, AddressOf mnuExit_Click)
         mnuMain.Items.Add(mnuFile)
+        Dim mnuMaster As New ToolStripMenuItem("マスタ(&M)")
+        mnuMaster.DropDownItems.Add("分類(&C)", Nothing, AddressOf mnuClass_Click)
+        mnuMain.Items.Add(mnuMaster)
+        Dim mnuSystem As New ToolStripMenuItem("システム(&S)")
+        mnuSystem.DropDownItems.Add("ISJexインターフェース(&I)", Nothing, Sub() P_subShowChild(Of frmSYS902)())
+        mnuMain.Items.Add(mnuSystem)
         txtSearch = New ToolStripTextBox("txtSearch")
         mnuMain.Items.Add(txtSearch)
 
@@ -44,6 +50,29 @@ Public Class frmREG090
             G_fncSetStatusLabel(G_stcUserInfo.strUserNm)
         Catch ex As Exception
             G_fncMsgBox(Me.Text & G_MSG_CD_E0001 & ex.Message, vbCritical, My.Application.Info.Title)
+        End Try
+    End Sub
+
+    ''' <summary>Shows a screen as a child window, or brings it forward when it is open.</summary>
+    Private Sub P_subShowChild(Of T As {Form, New})()
+        For Each frm As Form In Me.MdiChildren
+            If TypeOf frm Is T Then
+                frm.Activate()
+                Return
+            End If
+        Next
+        Dim frmNew As New T
+        frmNew.MdiParent = Me
+        frmNew.Show()
+    End Sub
+
+    Private Sub mnuClass_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            Using frm As New frmMST015_01
+                frm.F_fncShow("CLASS", "分類", CODE_DIGIT.CLASS_CD, 40)
+            End Using
+        Catch ex As Exception
+            G_fncMsgBox("E0001", Me.Text, ex.Message)
         End Try
     End Sub
 

@@ -927,7 +927,7 @@ Namespace GrapeCity.Win.ElTabelle
                     If e.KeyCode = Keys.Enter AndAlso TypeOf sender Is TextBox AndAlso DirectCast(sender, TextBox).Multiline AndAlso Not e.Control Then Return
                     P_subEndEdit(True)
                     Me.Focus()
-                    P_subKey(e)
+                    Me.OnKeyDown(e)
                     e.Handled = True
             End Select
         End Sub
