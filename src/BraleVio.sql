@@ -77,8 +77,8 @@ INSERT INTO SAT001 (KIND_CD, CODE, KIND_NM, VALUE1, OUT_ORDER) VALUES
 INSERT INTO SAT004 (KIND_CD, FLG_ID, KIND_NM, VALUE1, OUT_ORDER) VALUES
   ('TAX_FLG', 0, '課税区分', '課税', 1), ('TAX_FLG', 1, '課税区分', '非課税', 2),
   ('TAX_UNIT', 1, '消費税計算単位', '明細単位', 1), ('TAX_UNIT', 2, '消費税計算単位', '伝票単位', 2),
-  ('TAX_ROUND', 1, '消費税端数処理', '四捨五入', 1), ('TAX_ROUND', 2, '消費税端数処理', '切り捨て', 2),
-  ('TAX_ROUND', 3, '消費税端数処理', '切り上げ', 3),
+  ('TAX_ROUND', 5, '消費税端数処理', '四捨五入', 1), ('TAX_ROUND', 3, '消費税端数処理', '切り捨て', 2),
+  ('TAX_ROUND', 1, '消費税端数処理', '切り上げ', 3),
   ('UNSETTLE_FLG', 0, '諸口区分', '通常', 1), ('UNSETTLE_FLG', 1, '諸口区分', '諸口', 2),
   ('BDT091.SENDER_KIND', 1, '送信種別', 'FAX送信', 1), ('BDT091.SENDER_KIND', 2, '送信種別', '郵送', 2),
   ('BDT091.SENDER_KIND', 3, '送信種別', 'メール送信', 3);
@@ -89,7 +89,7 @@ INSERT INTO BMT015 (KIND_CD, CODE, KIND_NM, VALUE1, OUT_ORDER) VALUES
   ('M_UNIT', '01', '単位', '個', 1), ('M_UNIT', '02', '単位', '本', 2), ('M_UNIT', '03', '単位', '箱', 3), ('M_UNIT', '04', '単位', '式', 4);
 
 INSERT INTO BMT011 (COMPANY_CD, COMPANY_NM, TAX_ROUND, SETTLE_M, SETTLE_D, OUT_ORDER, ISRT_DT, UPDT_DT) VALUES
-  ('*', 'サンプル商事株式会社', 1, 3, '31', 0, datetime('now', 'localtime'), datetime('now', 'localtime'));
+  ('*', 'サンプル商事株式会社', 5, 3, '31', 0, datetime('now', 'localtime'), datetime('now', 'localtime'));
 
 INSERT INTO BMT001 (USER_CD, USER_NM, OUT_ORDER, ISRT_DT, UPDT_DT) VALUES
   ('999', '管理者', 0, datetime('now', 'localtime'), datetime('now', 'localtime'));

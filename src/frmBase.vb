@@ -46,6 +46,23 @@ Public Class frmBase
         Return True
     End Function
 
+    ''' <summary>Adds a run button, in the screens' colours, to the right end of a button bar.</summary>
+    Protected Shared Function P_fncAddRunButton(ByVal pnlBar As FlowLayoutPanel, ByVal strText As String) As Button
+        Dim btn As New Button With {.Text = strText, .Size = New Size(80, 24), .Margin = New Padding(0), _
+                                    .BackColor = Color.Navy, .ForeColor = Color.White, .FlatStyle = FlatStyle.Flat}
+        btn.FlatAppearance.BorderColor = Color.Green
+        pnlBar.Controls.Add(btn)
+        Return btn
+    End Function
+
+    ''' <summary>A button bar along the bottom of the screen; its buttons line up from the right.</summary>
+    Protected Function P_fncAddRunButtonBar() As FlowLayoutPanel
+        Dim pnlBar As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 24, .BackColor = Color.Navy, _
+                                                .FlowDirection = FlowDirection.RightToLeft, .Padding = New Padding(0)}
+        Me.Controls.Add(pnlBar)
+        Return pnlBar
+    End Function
+
     ''' <summary>The screen's title.</summary>
     Protected Function P_fncGetMeText() As String
         Return Me.Text

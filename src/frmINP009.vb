@@ -1,4 +1,4 @@
-Imports ISJ.Common.Utility.UtilString
+Imports TORVAVIK.Common.Utility.UtilString
 
 Public Class frmINP009
 

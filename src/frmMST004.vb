@@ -1,7 +1,7 @@
 Imports GrapeCity.Win.ElTabelle
 Imports GrapeCity.Win.ElTabelle.Editors
-Imports ISJ.Common.Utility
-Imports ISJ.Common.Utility.UtilString
+Imports TORVAVIK.Common.Utility
+Imports TORVAVIK.Common.Utility.UtilString
 Imports System.Text
 Imports BraleVio.modBaseConstant
 Imports BraleVio.modBaseFunction

@@ -21,6 +21,13 @@ Public Class frmREG090
         Dim mnuFile As New ToolStripMenuItem("ファイル(&F)")
         mnuFile.DropDownItems.Add("終了(&X)", Nothing, AddressOf mnuExit_Click)
         mnuMain.Items.Add(mnuFile)
+        Dim mnuOrder As New ToolStripMenuItem("発注(&O)")
+        mnuOrder.DropDownItems.Add("新規入力(&N)", Nothing, Sub() P_subShowOrder(frmREG091.MODE.INSERT))
+        mnuOrder.DropDownItems.Add("新規参照(&R)", Nothing, Sub() P_subShowOrder(frmREG091.MODE.REF_INSERT))
+        mnuOrder.DropDownItems.Add("修正(&U)", Nothing, Sub() P_subShowOrder(frmREG091.MODE.UPDATE))
+        mnuOrder.DropDownItems.Add("削除(&D)", Nothing, Sub() P_subShowOrder(frmREG091.MODE.DELETE))
+        mnuOrder.DropDownItems.Add("照会(&V)", Nothing, Sub() P_subShowOrder(frmREG091.MODE.REFERENCE))
+        mnuMain.Items.Add(mnuOrder)
         Dim mnuMaster As New ToolStripMenuItem("マスタ(&M)")
         mnuMaster.DropDownItems.Add("分類(&C)", Nothing, AddressOf mnuClass_Click)
         mnuMain.Items.Add(mnuMaster)
@@ -64,6 +71,25 @@ Public Class frmREG090
         Dim frmNew As New T
         frmNew.MdiParent = Me
         frmNew.Show()
+    End Sub
+
+    ''' <summary>Opens the order slip in a mode, or switches the open one to it.</summary>
+    Private Sub P_subShowOrder(ByVal bytMode As frmREG091.MODE)
+        Try
+            For Each frm As Form In Me.MdiChildren
+                If TypeOf frm Is frmREG091 Then
+                    frm.Activate()
+                    CType(frm, frmREG091).F_fncSetMode(bytMode)
+                    Return
+                End If
+            Next
+            Dim frmNew As New frmREG091
+            frmNew.F_Mode = bytMode
+            frmNew.MdiParent = Me
+            frmNew.Show()
+        Catch ex As Exception
+            G_fncMsgBox("E0001", Me.Text, ex.Message)
+        End Try
     End Sub
 
     Private Sub mnuClass_Click(ByVal sender As Object, ByVal e As EventArgs)

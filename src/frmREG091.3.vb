@@ -78,7 +78,7 @@ Partial Public Class frmREG091
         End Try
     End Sub
 
-    Private Sub SearchCd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTradeCd.Click, btnStaffCd.Click, btnIndustryCd.Click, btnOutOrdNo.Click
+    Private Sub SearchCd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTradeCd.Click, btnStaffCd.Click, btnIndustryCd.Click
         Dim intTarget As Integer
         Dim udtResult As frmLST000.Lst000_Return
         Dim strWhere As String = ""

@@ -395,10 +395,10 @@ Partial Public Class frmREG091
             ' be applied again whenever the client changes.
             If TradeMaster.bytUnsettleFlg = 1 Then
                 '取引先正式名称２使用可能
-                G_fncSetInputManConfig(iedFormalNm1, INPUT_NO)
+                G_fncSetInputManConfig(iedFormalNm1, INPUT_YES_MUST)
             Else
                 '取引先正式名称２使用不可
-                G_fncSetInputManConfig(iedFormalNm1, INPUT_YES_MUST)
+                G_fncSetInputManConfig(iedFormalNm1, INPUT_NO)
             End If
 
             TradeMaster = Nothing

@@ -1,5 +1,5 @@
-Imports ISJ.Common.Utility.UtilString
-Imports ISJ.Common.Utility.UtilNumber
+Imports TORVAVIK.Common.Utility.UtilString
+Imports TORVAVIK.Common.Utility.UtilNumber
 Imports System.Text
 Partial Class frmREG091_01
     Inherits frmBase
@@ -301,7 +301,7 @@ Partial Class frmREG091_01
         End Try
     End Sub
 
-    Private Sub SearchCd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMaterialCd.Click, btnConSectionCd.Click, btnDeliveryPlace.Click
+    Private Sub SearchCd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMaterialCd.Click, btnConSectionCd.Click
 
         Try
             Dim intMasterNo As Integer
@@ -510,7 +510,7 @@ Partial Class frmREG091_01
 
         Try
             '丸め区分
-            Dim bytTaxRound As Byte             '形式区分マスタの設定値(1:四捨五入、2:切捨て、3:切り上げ)
+            Dim bytTaxRound As Byte             '形式区分マスタの設定値(TAX_ROUND)
             Dim decTranAmount As Decimal = 0  '取引金額
             Dim decTaxAmount As Decimal = 0   '消費税金額
             Dim strBuffer As String
@@ -530,15 +530,15 @@ Partial Class frmREG091_01
 
             '形式区分マスタの設定値に応じて丸め処理を行う
             Select Case bytTaxRound
-                Case 1  '1:四捨五入
+                Case TAX_ROUND.ROUND  '四捨五入
 
                     decTranAmount = DecRound(inuQuantity.Value * inuUnitPrice.Value)
 
-                Case 3  '3:切り上げ
+                Case TAX_ROUND.CEIL  '切り上げ
 
                     decTranAmount = DecCeil(inuQuantity.Value * inuUnitPrice.Value)
 
-                Case Else '(Case 2:切捨て)
+                Case Else '(TAX_ROUND.FLOOR:切捨て)
 
                     decTranAmount = DecFloor(inuQuantity.Value * inuUnitPrice.Value)
 

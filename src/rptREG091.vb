@@ -1,5 +1,5 @@
 Imports System.Data.Common
-Imports ISJ.Common.Utility
+Imports TORVAVIK.Common.Utility
 
 '------------------------------------------------------------------------------------------
 '　処理概要：請書/注文書出力設定（個別）

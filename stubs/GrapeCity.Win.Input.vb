@@ -196,6 +196,7 @@ Namespace GrapeCity.Win.Input
 
         Public Overrides Property Text As String
             Get
+                If m_ctlInner Is Nothing Then Return MyBase.Text
                 Return m_ctlInner.Text
             End Get
             Set(ByVal value As String)
@@ -402,17 +403,19 @@ Namespace GrapeCity.Win.Input
             End Set
         End Property
 
-        Public Property Value As Decimal?
+        ''' <summary>The number as a Decimal, Nothing when empty; any number or numeric text may be assigned.</summary>
+        Public Property Value As Object
             Get
-                Return m_decValue
+                If m_decValue.HasValue Then Return m_decValue.Value
+                Return Nothing
             End Get
-            Set(ByVal value As Decimal?)
-                P_subSetValue(value, False)
+            Set(ByVal value As Object)
+                P_subSetValue(P_fncParse(If(value Is Nothing OrElse IsDBNull(value), "", Convert.ToString(value, CultureInfo.InvariantCulture))), False)
             End Set
         End Property
 
         Public Sub SetValue(ByVal objValue As Object)
-            Me.Value = P_fncParse(If(objValue Is Nothing OrElse IsDBNull(objValue), "", objValue.ToString()))
+            Me.Value = objValue
         End Sub
 
         Public Overrides Property Text As String

@@ -29,11 +29,10 @@ Namespace TORVAVIK.Common.Utility
             End Try
         End Function
 
-        ''' <summary>A quoted SQL string literal; an empty value gives NULL.</summary>
+        ''' <summary>A quoted SQL string literal ('' for Nothing); the callers write NULL themselves.</summary>
         <Extension()>
         Public Function ToSql(ByVal strValue As String) As String
-            If String.IsNullOrEmpty(strValue) Then Return "NULL"
-            Return "'" & strValue.Replace("'", "''") & "'"
+            Return "'" & (strValue & "").Replace("'", "''") & "'"
         End Function
 
         Public Function ToSql(ByVal strValue As String, ByVal intMember As SqlStringMember) As String

@@ -53,19 +53,24 @@ Namespace TORVAVIK.OleDb
             Return String.Concat(parts)
         End Function
 
-        Private Function P_fncCommand(ByVal strSql As String) As SqliteCommand
+        Private Function P_fncCommand(ByVal strSql As String, ByVal ParamArray objValues() As Object) As SqliteCommand
             Dim cmd As SqliteCommand = m_objConnection.CreateCommand()
             cmd.CommandText = ToSqlite(strSql)
             cmd.Transaction = m_objTransaction
+            For Each objValue As Object In objValues
+                cmd.Parameters.Add(New SqliteParameter With {.Value = If(objValue, DBNull.Value)})
+            Next
             Return cmd
         End Function
 
-        Public Function ExecuteReader(ByVal strSql As String) As DbDataReader
-            Return P_fncCommand(strSql).ExecuteReader()
+        ''' <summary>Runs a query; each ? in it takes the next of objValues as a parameter.</summary>
+        Public Function ExecuteReader(ByVal strSql As String, ByVal ParamArray objValues() As Object) As DbDataReader
+            Return P_fncCommand(strSql, objValues).ExecuteReader()
         End Function
 
-        Public Function ExecuteNonQuery(ByVal strSql As String) As Integer
-            Using cmd As SqliteCommand = P_fncCommand(strSql)
+        ''' <summary>Runs a statement; each ? in it takes the next of objValues as a parameter.</summary>
+        Public Function ExecuteNonQuery(ByVal strSql As String, ByVal ParamArray objValues() As Object) As Integer
+            Using cmd As SqliteCommand = P_fncCommand(strSql, objValues)
                 Return cmd.ExecuteNonQuery()
             End Using
         End Function

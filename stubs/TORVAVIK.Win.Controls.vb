@@ -155,7 +155,13 @@ Namespace TORVAVIK.Win.Reporting
 End Namespace
 Namespace TORVAVIK.Win.[Enum]
 End Namespace
-Namespace TORVAVIK.Win.Utility
-End Namespace
 Namespace TORVAVIK.Common.Attribute
+End Namespace
+
+Namespace TORVAVIK.Win.Utility
+    ''' <summary>The input modes of G_fncSetInputManConfig by name.</summary>
+    Public Module InputMode
+        Public Const INPUT_YES_MUST As Byte = 1     ' 必須
+        Public Const INPUT_NO As Byte = 2           ' 入力不可
+    End Module
 End Namespace

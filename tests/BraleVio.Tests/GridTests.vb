@@ -3,7 +3,7 @@ Imports System.Reflection
 ''' <summary>The class list (frmMST015_01) on the grid, and frmSYS902.</summary>
 Public Class GridTests
 
-    Private Shared Function P_fncMenu(ByVal frm As frmREG090, ByVal strText As String) As ToolStripMenuItem
+    Friend Shared Function P_fncMenu(ByVal frm As frmREG090, ByVal strText As String) As ToolStripMenuItem
         For Each top As ToolStripMenuItem In frm.mnuMain.Items.OfType(Of ToolStripMenuItem)()
             For Each item As ToolStripMenuItem In top.DropDownItems.OfType(Of ToolStripMenuItem)()
                 If item.Text.StartsWith(strText) Then Return item

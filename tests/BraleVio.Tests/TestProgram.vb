@@ -71,6 +71,15 @@ Friend Module TestProgram
         tmr.Start()
     End Sub
 
+    ''' <summary>Test data: supplier 0001 of industry 001 (taxed per slip, rounding down) and its items 0001 and 0002 of class 001.</summary>
+    Friend Sub AddSupplierAndItems()
+        G_objDbClient.ExecuteNonQuery("INSERT INTO BMT004 (TRADE_CD, TRADE_NM, FORMAL_NM1, TRADE_CHARGE, ZIP_CD, ADDRESS1, TEL, TAX_FLG, TAX_UNIT, TAX_ROUND, UNSETTLE_FLG)" & _
+                                      " VALUES ('0001', '東西文具', '東西文具株式会社', '田中', '100-0001', '東京都千代田区1-1', '03-0000-0001', 0, 2, 3, 0)")
+        G_objDbClient.ExecuteNonQuery("INSERT INTO BMT071 (TRADE_CD, INDUSTRY_CD) VALUES ('0001', '001')")
+        G_objDbClient.ExecuteNonQuery("INSERT INTO BMT041 (MATERIAL_CD, MATERIAL_NM, CLASS_CD, UNIT, TRD_PRICE, LOT_ORDER_CNT, TRADE_CD, UNSETTLE_FLG)" & _
+                                      " VALUES ('0001', 'ボールペン', '001', '本', 120, 0, '0001', 0), ('0002', 'コピー用紙', '001', '箱', 1500, 0, '0001', 0)")
+    End Sub
+
     ''' <summary>Runs a query on the program's database and returns the first value.</summary>
     Friend Function QueryValue(ByVal strSql As String) As Object
         Using rd As Common.DbDataReader = G_objDbClient.ExecuteReader(strSql)
