@@ -29,10 +29,11 @@ Namespace TORVAVIK.Common.Utility
             End Try
         End Function
 
-        ''' <summary>A quoted SQL string literal ('' for Nothing); the callers write NULL themselves.</summary>
+        ''' <summary>A quoted SQL string literal; an empty text gives NULL (the reports test fields for NULL).</summary>
         <Extension()>
         Public Function ToSql(ByVal strValue As String) As String
-            Return "'" & (strValue & "").Replace("'", "''") & "'"
+            If String.IsNullOrEmpty(strValue) Then Return "NULL"
+            Return "'" & strValue.Replace("'", "''") & "'"
         End Function
 
         Public Function ToSql(ByVal strValue As String, ByVal intMember As SqlStringMember) As String

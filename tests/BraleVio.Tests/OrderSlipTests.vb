@@ -164,6 +164,41 @@ Public Class OrderSlipTests
     End Sub
 
     <Fact>
+    Public Sub Line_PicksTheDeliveryPlaceAndEditsThePlaceList()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        AddSupplierAndItems()
+        Using frmMain As New frmREG090
+            frmMain.Show()
+            Dim frm As frmREG091 = P_fncOpen(frmMain, "新規入力")
+            Dim strPlace As String = "", strItems As String = ""
+            Dim blnAddressBook As Boolean = True
+            WhenShown(Of frmREG091_01)(Sub(dlg)
+                                           WhenShown(Of frmINP009)(Sub(inp)
+                                                                       blnAddressBook = inp.btnProcMst043.Enabled
+                                                                       inp.btnProcMst011.PerformClick()
+                                                                       inp.btnDisp.PerformClick()
+                                                                       inp.btnOk.PerformClick()
+                                                                   End Sub)
+                                           dlg.btnDeliveryPlace.PerformClick()
+                                           strPlace = dlg.icoDeliveryPlace.Text
+                                           WhenShown(Of frmMST015)(Sub(lst)
+                                                                       lst.eshList(0, 0).Text = "本社倉庫"
+                                                                       lst.btnReg.PerformClick()
+                                                                       lst.btnClose.PerformClick()
+                                                                   End Sub)
+                                           dlg.btnDelivery.PerformClick()
+                                           strItems = String.Join(",", dlg.icoDeliveryPlace.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+                                           dlg.btnBack.PerformClick()
+                                       End Sub)
+            frm.btnDetailAdd.PerformClick()
+            Assert.False(blnAddressBook)
+            Assert.Equal("サンプル商事株式会社", strPlace)
+            Assert.Equal("本社倉庫", strItems)
+        End Using
+        StopProgram(app)
+    End Sub
+
+    <Fact>
     Public Sub Register_RefusesASlipWithoutSupplierOrLines()
         Dim app As Global.BraleVio.My.MyApplication = StartProgram()
         AddSupplierAndItems()
