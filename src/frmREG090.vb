@@ -27,6 +27,8 @@ Public Class frmREG090
         mnuOrder.DropDownItems.Add("修正(&U)", Nothing, Sub() P_subShowOrder(frmREG091.MODE.UPDATE))
         mnuOrder.DropDownItems.Add("削除(&D)", Nothing, Sub() P_subShowOrder(frmREG091.MODE.DELETE))
         mnuOrder.DropDownItems.Add("照会(&V)", Nothing, Sub() P_subShowOrder(frmREG091.MODE.REFERENCE))
+        mnuOrder.DropDownItems.Add(New ToolStripSeparator)
+        mnuOrder.DropDownItems.Add("発注一覧表(&L)", Nothing, Sub() P_subShowChild(Of frmRPT091)())
         mnuMain.Items.Add(mnuOrder)
         Dim mnuMaster As New ToolStripMenuItem("マスタ(&M)")
         mnuMaster.DropDownItems.Add("分類(&C)", Nothing, AddressOf mnuClass_Click)

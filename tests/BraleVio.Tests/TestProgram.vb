@@ -58,6 +58,30 @@ Friend Module TestProgram
         Return obj.GetType().GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(obj)
     End Function
 
+    ''' <summary>Answers the next save dialog with strPath: types it as the file name and presses Save.</summary>
+    Friend Sub WhenSaveDialog(ByVal strPath As String)
+        Dim tmr As New Timer With {.Interval = 40}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
+                                 If frm Is Nothing Then Return
+                                 tmr.Stop()
+                                 tmr.Dispose()
+                                 Dim controls As List(Of Control) = P_fncAllControls(frm)
+                                 controls.OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".xls")).Text = strPath
+                                 controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    Private Function P_fncAllControls(ByVal ctl As Control) As List(Of Control)
+        Dim lst As New List(Of Control)
+        For Each c As Control In ctl.Controls
+            lst.Add(c)
+            lst.AddRange(P_fncAllControls(c))
+        Next
+        Return lst
+    End Function
+
     ''' <summary>Runs action on the first visible form of type T once it shows (a modal one included).</summary>
     Friend Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
         Dim tmr As New Timer With {.Interval = 40}
