@@ -1137,7 +1137,7 @@ Public Class frmMST004
                     ReDim Preserve P_fncGetIndustryCd(i)
                     ' Appending "" turns a DBNull code into an empty string. The first row read
                     ' overwrites the index 0 created above.
-                    P_fncGetIndustryCd(i) = DR("INDUSTRY_CD") & ""
+                    P_fncGetIndustryCd.SetValue(DR("INDUSTRY_CD") & "", i)
                     i += 1
                 End While
 

@@ -153,3 +153,18 @@ Namespace TORVAVIK.Common.Utility
     End Class
 
 End Namespace
+
+Namespace TORVAVIK.Common.Utility
+
+    Public NotInheritable Class UtilDataType
+        Private Sub New()
+        End Sub
+
+        ''' <summary>How a grid's cells are edited: typed into directly, or only read.</summary>
+        Public Enum EDIT_TYPE
+            DIRECT_INPUT = 0
+            READ_ONLY = 1
+        End Enum
+    End Class
+
+End Namespace
