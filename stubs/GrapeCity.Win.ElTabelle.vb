@@ -1211,11 +1211,13 @@ Namespace GrapeCity.Win.ElTabelle.Editors
         Auto = 1
         Always = 2
     End Enum
-    ''' <summary>Which member of a combo item a value is matched with: Text its content, Value its key.</summary>
+    ''' <summary>
+    ''' Which member of a combo item is meant. Value: its key. Text: the item as text, found by
+    ''' its content or else by its key's text, and read as its key (the screens use it both ways).
+    ''' </summary>
     Public Enum TargetMember
-        Text = 0
-        Description = 1
         Value = 2
+        Text = 3
     End Enum
 
     Public Class NumberFormat
@@ -1426,9 +1428,10 @@ Namespace GrapeCity.Win.ElTabelle.Editors
         Public Function FindStringExact(ByVal strText As String, ByVal intStart As Integer, ByVal objMember As TargetMember) As Integer
             For i As Integer = Math.Max(0, intStart + 1) To m_lstItems.Count - 1
                 Dim it As SuperiorComboItem = m_lstItems(i)
-                Dim objKey As Object = If(objMember = TargetMember.Text, it.Content, If(objMember = TargetMember.Description, it.Description, it.Value))
-                If (objKey & "") = (strText & "") Then Return i
+                If (it.Value & "") = (strText & "") AndAlso objMember = TargetMember.Value Then Return i
+                If (it.Content & "") = (strText & "") AndAlso objMember = TargetMember.Text Then Return i
             Next
+            If objMember = TargetMember.Text Then Return FindStringExact(strText, intStart, TargetMember.Value)
             Return -1
         End Function
         Public Overrides Function ToValue(ByVal objValue As Object) As Object
@@ -1439,7 +1442,7 @@ Namespace GrapeCity.Win.ElTabelle.Editors
         Public Overrides Function ParseText(ByVal strText As String) As Object
             If strText = "" Then Return Nothing
             Dim i As Integer = FindStringExact(strText, -1, TargetMember.Text)
-            If i >= 0 Then Return i
+            If i >= 0 AndAlso (m_lstItems(i).Content & "") = strText Then Return i
             Return If(Editable, CObj(strText), Nothing)
         End Function
         Public Overrides Function ToText(ByVal objValue As Object) As String

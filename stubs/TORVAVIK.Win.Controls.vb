@@ -141,9 +141,28 @@ Namespace TORVAVIK.Win.Controls
             objEditor.Items.Add(New SuperiorComboItem(strContent, objValue, strDescription))
         End Sub
 
-        ''' <summary>Writes the cells' text to an .xls workbook, one sheet named as this grid.</summary>
+        ''' <summary>Writes the cells' text to an .xls workbook, its sheet named as this grid, with the cells' colours, borders and the columns' widths.</summary>
         Public Sub SaveXlsFile(ByVal strPath As String)
-            Throw New NotSupportedException("SaveXlsFile")
+            Using xls As New TORVAVIK.Win.Utility.Excel With {.FilePath = strPath, .FileName = Me.Name}
+                xls.Open()
+                For intCol As Integer = 0 To MaxColumns - 1
+                    Dim strCol As String = TORVAVIK.Win.Utility.Excel.ColumnLetters(intCol)
+                    xls.ColumnsColumnWidth(strCol & ":" & strCol, Math.Max(1, Columns(intCol).Width \ 7))
+                    For intRow As Integer = 0 To MaxRows - 1
+                        Dim strCell As String = strCol & (intRow + 1).ToString()
+                        Dim objCell As Cell = Item(intCol, intRow)
+                        xls.RangeValue(strCell, "'" & objCell.Text)
+                        If Not objCell.m_objBackColor.IsEmpty Then xls.RangeBackColor(strCell, objCell.m_objBackColor)
+                        For Each b As Borders In objCell.BorderLines.Keys
+                            xls.RangeBorders(strCell, If(b = Borders.Left, TORVAVIK.Win.Utility.Excel.XlBordersIndex.xlEdgeLeft, _
+                                                      If(b = Borders.Top, TORVAVIK.Win.Utility.Excel.XlBordersIndex.xlEdgeTop, _
+                                                      If(b = Borders.Right, TORVAVIK.Win.Utility.Excel.XlBordersIndex.xlEdgeRight, TORVAVIK.Win.Utility.Excel.XlBordersIndex.xlEdgeBottom))), _
+                                             TORVAVIK.Win.Utility.Excel.XlLineStyle.xlContinuous)
+                        Next
+                    Next
+                Next
+                xls.SaveClose(True)
+            End Using
         End Sub
     End Class
 

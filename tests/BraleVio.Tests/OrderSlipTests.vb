@@ -60,8 +60,7 @@ Public Class OrderSlipTests
     ''' <summary>Double-clicks the first line of the slip, and runs action on the line dialog that opens.</summary>
     Private Shared Sub P_subOpenFirstLine(ByVal frm As frmREG091, ByVal action As Action(Of frmREG091_01))
         WhenShown(action)
-        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
-            .Invoke(frm.eshDetail, {New MouseEventArgs(MouseButtons.Left, 2, 5, 65, 0)})
+        ClickCell(frm.eshDetail, 0, 0, True)
     End Sub
 
     Private Shared Function P_fncLines(ByVal strNo As String) As String

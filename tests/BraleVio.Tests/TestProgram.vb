@@ -104,6 +104,20 @@ Friend Module TestProgram
                                       " VALUES ('0001', 'ボールペン', '001', '本', 120, 0, '0001', 0), ('0002', 'コピー用紙', '001', '箱', 1500, 0, '0001', 0)")
     End Sub
 
+    ''' <summary>Clicks (or double-clicks) a cell of a grid with the mouse, at the cell's place on the unscrolled grid.</summary>
+    Friend Sub ClickCell(ByVal sheet As GrapeCity.Win.ElTabelle.Sheet, ByVal intCol As Integer, ByVal intRow As Integer, Optional ByVal blnDouble As Boolean = False)
+        Dim x As Integer = If(sheet.RowHeaders.Visible, sheet.RowHeaders.Width, 0) + 3
+        For c As Integer = 0 To intCol - 1
+            If Not sheet.Columns(c).Hidden Then x += sheet.Columns(c).Width
+        Next
+        Dim y As Integer = sheet.ColumnHeaders.MaxRows * sheet.ColumnHeaders.Height + 3
+        For r As Integer = 0 To intRow - 1
+            y += sheet.Rows(r).Height
+        Next
+        Dim strMethod As String = If(blnDouble, "OnMouseDoubleClick", "OnMouseDown")
+        GetType(Control).GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(sheet, {New MouseEventArgs(MouseButtons.Left, If(blnDouble, 2, 1), x, y, 0)})
+    End Sub
+
     ''' <summary>Runs a query on the program's database and returns the first value.</summary>
     Friend Function QueryValue(ByVal strSql As String) As Object
         Using rd As Common.DbDataReader = G_objDbClient.ExecuteReader(strSql)
