@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>The class list (frmMST015_01) on the grid, and frmSYS902.</summary>
 Public Class GridTests
 
@@ -11,10 +9,6 @@ Public Class GridTests
         Next
         Throw New ArgumentException(strText)
     End Function
-
-    Private Shared Sub P_subKey(ByVal ctl As Control, ByVal objKey As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {New KeyEventArgs(objKey)})
-    End Sub
 
     Private Shared Function P_fncClasses() As String
         Dim lst As New List(Of String)
@@ -34,8 +28,8 @@ Public Class GridTests
             WhenShown(Of frmMST015_01)(Sub(frm)
                                            With frm.eshList
                                                .ActivePosition = New GrapeCity.Win.ElTabelle.Position(0, .MaxRows - 1)
-                                               P_subKey(frm.eshList, Keys.Down)
-                                               P_subKey(frm.eshList, Keys.Down)
+                                               PressKey(frm.eshList, Keys.Down)
+                                               PressKey(frm.eshList, Keys.Down)
                                                .Item(0, 2).Text = "003" : .Item(1, 2).Text = "文具"
                                                .Item(0, 3).Text = "004" : .Item(1, 3).Text = "工具"
                                                .ActivePosition = New GrapeCity.Win.ElTabelle.Position(1, 3)

@@ -162,4 +162,59 @@ Public Class MasterTests
         StopProgram(app)
     End Sub
 
+    <Fact>
+    Public Sub Company_SavesNameClosingDayRoundingAndATaxRateThatTheNextSlipUses()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        AddSupplierAndItems()
+        Using frmMain As New frmREG090
+            frmMain.Show()
+            Dim frm As frmMST011 = P_fncOpen(Of frmMST011)(frmMain, "基本情報")
+            frm.iedCompanyNm.Text = "北斗商事株式会社"
+            frm.iedAddress1.Text = "東京都中央区1-1"
+            frm.iedUserNm.Text = "山田"
+            frm.icoSettleD.SetSelectedIndex("20")
+            frm.icoTaxRound.SetSelectedIndex("1")
+            frm.eshList.ActivePosition = New GrapeCity.Win.ElTabelle.Position(0, frm.eshList.MaxRows - 1)
+            PressKey(frm.eshList, Keys.Down)
+            frm.eshList(0, 4).Text = Today.AddDays(-1).ToString("yyyy/MM/dd")
+            frm.eshList(1, 4).Text = "12"
+            frm.btnReg.PerformClick()
+            Assert.Equal({"登録します。よろしいですか？", "登録しました。"}, Messages)
+            Assert.Equal("北斗商事株式会社 20 1", QueryValue("SELECT COMPANY_NM || ' ' || SETTLE_D || ' ' || TAX_ROUND FROM BMT011 WHERE COMPANY_CD = '*'"))
+            Assert.Equal("山田", QueryValue("SELECT USER_NM FROM BMT001 WHERE USER_CD = '999'"))
+            Assert.Equal(5L, QueryValue("SELECT COUNT(*) FROM BMT014"))
+            frm.Close()
+
+            Dim strNo As String = OrderSlipTests.WriteSlip(frmMain).iedOutOrdNo.Text
+            Dim rpt As New rptREG091
+            rpt.G_fncRunDocument(New NoStructure With {.strNo1 = strNo, .strNo2 = ""}, "", "注文書")
+            Assert.Contains("403", rpt.Document.Pages(0).Texts())
+            Assert.Contains("北斗商事株式会社", rpt.Document.Pages(0).Texts())
+        End Using
+        StopProgram(app)
+    End Sub
+
+    <Fact>
+    Public Sub Industry_AddsANewIndustryThroughEdit()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        Dim strList As String = ""
+        WhenShown(Of frmMST044)(Sub(sel)
+                                    sel.btnEdit.PerformClick()
+                                    sel.eshList(1, 2).Text = "003"
+                                    sel.eshList(2, 2).Text = "建設"
+                                    sel.btnReg.PerformClick()
+                                    sel.btnBack.PerformClick()
+                                    For r As Integer = 0 To sel.eshList.MaxRows - 1
+                                        strList &= sel.eshList(1, r).Text & sel.eshList(2, r).Text & ","
+                                    Next
+                                    sel.btnClose.PerformClick()
+                                End Sub)
+        Dim strCodes() As String = Nothing
+        Call New frmMST044().F_fncShow(strCodes)
+        Assert.Equal({"登録します。よろしいですか？", "登録しました。"}, Messages)
+        Assert.Equal("建設", QueryValue("SELECT INDUSTRY_NM FROM BMT044 WHERE INDUSTRY_CD = '003'"))
+        Assert.StartsWith("001事務用品,002機械・設備,003建設,", strList)
+        StopProgram(app)
+    End Sub
+
 End Class

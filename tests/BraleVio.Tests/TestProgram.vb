@@ -104,6 +104,11 @@ Friend Module TestProgram
                                       " VALUES ('0001', 'ボールペン', '001', '本', 120, 0, '0001', 0), ('0002', 'コピー用紙', '001', '箱', 1500, 0, '0001', 0)")
     End Sub
 
+    ''' <summary>Presses a key on a control.</summary>
+    Friend Sub PressKey(ByVal ctl As Control, ByVal objKey As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {New KeyEventArgs(objKey)})
+    End Sub
+
     ''' <summary>Clicks (or double-clicks) a cell of a grid with the mouse, at the cell's place on the unscrolled grid.</summary>
     Friend Sub ClickCell(ByVal sheet As GrapeCity.Win.ElTabelle.Sheet, ByVal intCol As Integer, ByVal intRow As Integer, Optional ByVal blnDouble As Boolean = False)
         Dim x As Integer = If(sheet.RowHeaders.Visible, sheet.RowHeaders.Width, 0) + 3
