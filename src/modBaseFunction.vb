@@ -1804,7 +1804,8 @@ Module modBaseFunction
             eshXls.SaveXlsFile(strPath)
 
             If System.IO.File.Exists(strPath) = True Then
-                Process.Start(strPath)
+                ' The desktop's opener opens it (Mono's shell execute refuses a document).
+                Process.Start("xdg-open", """" & strPath & """")
             Else
                 G_fncMsgBox("Excel出力に失敗しました。" & strPath & "が存在しません。", 48, My.Application.Info.Title)
             End If

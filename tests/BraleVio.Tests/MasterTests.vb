@@ -80,6 +80,7 @@ Public Class MasterTests
             Dim strPath As String = IO.Path.Combine(Environment.CurrentDirectory, "suppliers.xls")
             WhenSaveDialog(strPath)
             frm.btnExcelOutput.PerformClick()
+            Console.WriteLine("MSG " & String.Join(" / ", Messages).Replace(vbCr, " ").Replace(vbLf, " "))
             Using fs As New IO.FileStream(strPath, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim sheet As NPOI.SS.UserModel.ISheet = New HSSFWorkbook(fs).GetSheetAt(0)
                 Assert.Equal("仕入先コード", sheet.GetRow(0).GetCell(0).StringCellValue)

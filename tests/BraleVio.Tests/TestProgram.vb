@@ -22,6 +22,8 @@ Friend Module TestProgram
         Environment.CurrentDirectory = strDir
         Messages.Clear()
         P_subAnswerMessages()
+        ' The desktop's opener, which the exports call, opens nothing during the tests.
+        Environment.SetEnvironmentVariable("BROWSER", "true")
         Dim app As New Global.BraleVio.My.MyApplication
         P_subRaise(app, "OnStartup", New StartupEventArgs(New ReadOnlyCollection(Of String)(New String() {})))
         Return app
@@ -64,10 +66,12 @@ Friend Module TestProgram
         AddHandler tmr.Tick, Sub()
                                  Dim frm As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
                                  If frm Is Nothing Then Return
+                                 Dim controls As List(Of Control) = P_fncAllControls(frm)
+                                 Dim cboName As ComboBox = controls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.Text.EndsWith(".xls"))
+                                 If cboName Is Nothing Then Return
                                  tmr.Stop()
                                  tmr.Dispose()
-                                 Dim controls As List(Of Control) = P_fncAllControls(frm)
-                                 controls.OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".xls")).Text = strPath
+                                 cboName.Text = strPath
                                  controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
                              End Sub
         tmr.Start()
