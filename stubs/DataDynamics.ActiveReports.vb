@@ -206,7 +206,19 @@ Namespace DataDynamics.ActiveReports
         End Sub
         Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
             MyBase.OnPrintPage(e)
-            If m_intNext < m_lstPages.Count Then m_lstPages(m_intNext).Draw(e.Graphics)
+            If m_intNext < m_lstPages.Count Then
+                ' The page goes to the printer as a picture drawn at 200 dpi, as the preview shows it.
+                Dim objPage As Page = m_lstPages(m_intNext)
+                Using bmp As New Bitmap(CInt(objPage.Width * 2), CInt(objPage.Height * 2))
+                    bmp.SetResolution(200, 200)
+                    Using g As Graphics = Graphics.FromImage(bmp)
+                        g.Clear(Color.White)
+                        g.ScaleTransform(2, 2)
+                        objPage.Draw(g)
+                    End Using
+                    e.Graphics.DrawImage(bmp, 0, 0, objPage.Width, objPage.Height)
+                End Using
+            End If
             m_intNext += 1
             e.HasMorePages = m_intNext < m_lstPages.Count
         End Sub
