@@ -1221,10 +1221,10 @@ Namespace GrapeCity.Win.ElTabelle.Editors
     End Enum
 
     Public Class NumberFormat
-        Public ReadOnly Pattern As String
+        Inherits GrapeCity.Win.Input.NumberFormat
         Public Sub New(ByVal strPattern As String, ByVal strPositivePrefix As String, ByVal strPositiveSuffix As String, _
                        ByVal strNegativePrefix As String, ByVal strNegativeSuffix As String, ByVal strNull As String, ByVal strZero As String)
-            Pattern = strPattern
+            MyBase.New(strPattern, strPositivePrefix, strPositiveSuffix, strNegativePrefix, strNegativeSuffix, strNull, strZero)
         End Sub
     End Class
     Public Class MaskFormat
@@ -1234,13 +1234,13 @@ Namespace GrapeCity.Win.ElTabelle.Editors
         End Sub
     End Class
     Public Class DateFormat
-        Public ReadOnly Pattern As String
+        Inherits GrapeCity.Win.Input.DateFormat
         Public Sub New(ByVal strPattern As String, ByVal strNull As String, ByVal strPrompt As String)
-            Pattern = strPattern
+            MyBase.New(strPattern, strNull, strPrompt)
         End Sub
     End Class
     Public Class DateDisplayFormat
-        Inherits DateFormat
+        Inherits GrapeCity.Win.Input.DateDisplayFormat
         Public Sub New(ByVal strPattern As String, ByVal strNull As String, ByVal strPrompt As String)
             MyBase.New(strPattern, strNull, strPrompt)
         End Sub
@@ -1299,8 +1299,8 @@ Namespace GrapeCity.Win.ElTabelle.Editors
 
     Public Class NumberEditor
         Inherits Editor
-        Public Property Format As NumberFormat
-        Public Property DisplayFormat As NumberFormat
+        Public Property Format As GrapeCity.Win.Input.NumberFormat
+        Public Property DisplayFormat As GrapeCity.Win.Input.NumberFormat
         Public Property MinValue As Decimal = Decimal.MinValue
         Public Property MaxValue As Decimal = Decimal.MaxValue
         Public Overrides Function ToValue(ByVal objValue As Object) As Object
@@ -1316,7 +1316,7 @@ Namespace GrapeCity.Win.ElTabelle.Editors
         End Function
         Public Overrides Function ToText(ByVal objValue As Object) As String
             If objValue Is Nothing Then Return ""
-            Dim objFormat As NumberFormat = If(DisplayFormat, Format)
+            Dim objFormat As GrapeCity.Win.Input.NumberFormat = If(DisplayFormat, Format)
             Dim dec As Decimal = CDec(objValue)
             Return If(objFormat Is Nothing, dec.ToString(CultureInfo.InvariantCulture), dec.ToString(objFormat.Pattern, CultureInfo.InvariantCulture))
         End Function
@@ -1324,8 +1324,8 @@ Namespace GrapeCity.Win.ElTabelle.Editors
 
     Public Class DateEditor
         Inherits Editor
-        Public Property Format As DateFormat
-        Public Property DisplayFormat As DateFormat
+        Public Property Format As GrapeCity.Win.Input.DateFormat
+        Public Property DisplayFormat As GrapeCity.Win.Input.DateFormat
         Public Property ShowDropDown As Visibility
         Public Overrides Function ToValue(ByVal objValue As Object) As Object
             If TypeOf objValue Is DateTime Then Return objValue
@@ -1338,7 +1338,7 @@ Namespace GrapeCity.Win.ElTabelle.Editors
         End Function
         Public Overrides Function ToText(ByVal objValue As Object) As String
             If objValue Is Nothing Then Return ""
-            Dim objFormat As DateFormat = If(DisplayFormat, Format)
+            Dim objFormat As GrapeCity.Win.Input.DateFormat = If(DisplayFormat, Format)
             Return CDate(objValue).ToString(If(objFormat Is Nothing, "yyyy/MM/dd", objFormat.Pattern), CultureInfo.InvariantCulture)
         End Function
     End Class
