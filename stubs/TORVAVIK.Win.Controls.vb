@@ -29,6 +29,13 @@ Namespace TORVAVIK.Win.Controls
         ''' <summary>The length of a code kind: the member of the program's CODE_DIGIT or NUMBER_DIGIT of that name, 0 when none.</summary>
         Public Shared Function CodeLength(ByVal strKind As String) As Integer
             If String.IsNullOrEmpty(strKind) Then Return 0
+            If Not m_dicCodeLength.ContainsKey(strKind) Then m_dicCodeLength(strKind) = P_fncFindCodeLength(strKind)
+            Return m_dicCodeLength(strKind)
+        End Function
+
+        Private Shared ReadOnly m_dicCodeLength As New Dictionary(Of String, Integer)
+
+        Private Shared Function P_fncFindCodeLength(ByVal strKind As String) As Integer
             For Each asm In AppDomain.CurrentDomain.GetAssemblies()
                 For Each strEnum As String In {"CODE_DIGIT", "NUMBER_DIGIT"}
                     Dim t As Type = Nothing

@@ -163,6 +163,23 @@ Public Class OrderSlipTests
     End Sub
 
     <Fact>
+    Public Sub Header_ATypedSupplierCodeIsPaddedAndLookedUpOnLeaving()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        AddSupplierAndItems()
+        Using frmMain As New frmREG090
+            frmMain.Show()
+            Dim frm As frmREG091 = P_fncOpen(frmMain, "新規入力")
+            frm.iedTradeCd.Focus()
+            Application.DoEvents()
+            frm.iedTradeCd.Text = "1"
+            frm.iedMemo.Focus()
+            Application.DoEvents()
+            Assert.Equal("0001 東西文具 東西文具株式会社", frm.iedTradeCd.Text & " " & frm.lblTradeNm.Text & " " & frm.iedFormalNm1.Text)
+        End Using
+        StopProgram(app)
+    End Sub
+
+    <Fact>
     Public Sub Line_PicksTheDeliveryPlaceAndEditsThePlaceList()
         Dim app As Global.BraleVio.My.MyApplication = StartProgram()
         AddSupplierAndItems()
