@@ -14,8 +14,8 @@ Public Class frmREG090
         Me.Text = My.Application.Info.Title
         Me.IsMdiContainer = True
         Me.KeyPreview = True
-        Me.ClientSize = New Size(1024, 720)
-        Me.StartPosition = FormStartPosition.CenterScreen
+        Me.ClientSize = New Size(1240, 900)
+        Me.WindowState = FormWindowState.Maximized
 
         mnuMain = New MenuStrip
         Dim mnuFile As New ToolStripMenuItem("ファイル(&F)")
@@ -39,7 +39,7 @@ Public Class frmREG090
         Dim mnuSystem As New ToolStripMenuItem("システム(&S)")
         mnuSystem.DropDownItems.Add("ISJexインターフェース(&I)", Nothing, Sub() P_subShowChild(Of frmSYS902)())
         mnuMain.Items.Add(mnuSystem)
-        txtSearch = New ToolStripTextBox("txtSearch")
+        txtSearch = New ToolStripTextBox("txtSearch") With {.Size = New Size(160, 22)}
         mnuMain.Items.Add(txtSearch)
 
         stsMain = New StatusStrip

@@ -889,7 +889,7 @@ Namespace GrapeCity.Win.ElTabelle
             Dim rc As Rectangle = P_fncCellRect(m_objActive.Column, m_objActive.Row)
             Dim cbo As SuperiorComboEditor = TryCast(objCell.Editor, SuperiorComboEditor)
             If cbo IsNot Nothing Then
-                Dim ctl As New ComboBox With {.DropDownStyle = If(cbo.Editable, ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList)}
+                Dim ctl As New ComboBox With {.DropDownStyle = If(cbo.Editable, ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList), .Font = SystemFonts.DefaultFont}
                 For Each it As SuperiorComboItem In cbo.Items
                     ctl.Items.Add(it.Content & "")
                 Next

@@ -201,6 +201,7 @@ Namespace GrapeCity.Win.Input
             End Get
             Set(ByVal value As String)
                 m_ctlInner.Text = value
+                If TypeOf m_ctlInner Is TextBox Then DirectCast(m_ctlInner, TextBox).SelectionStart = 0
             End Set
         End Property
 
@@ -635,6 +636,12 @@ Namespace GrapeCity.Win.Input
         Public Event SelectedIndexChanged As EventHandler
         Protected Overridable Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             RaiseEvent SelectedIndexChanged(Me, e)
+        End Sub
+
+        ''' <summary>The list keeps the default font: Mono's drop-down shows no items at other heights.</summary>
+        Protected Overrides Sub OnFontChanged(ByVal e As EventArgs)
+            MyBase.OnFontChanged(e)
+            Inner.Font = SystemFonts.DefaultFont
         End Sub
 
         Protected ReadOnly Property Inner As ComboBox
