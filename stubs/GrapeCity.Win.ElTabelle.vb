@@ -1385,13 +1385,9 @@ Namespace GrapeCity.Win.ElTabelle.Editors
     End Class
 
     Public Class SuperiorComboItem
-        Public Property Content As Object
-        Public Property Value As Object
-        Public Property Description As Object
-        Public Sub New(ByVal objContent As Object, ByVal objValue As Object, ByVal objDescription As Object)
-            Content = objContent
-            Value = objValue
-            Description = objDescription
+        Inherits GrapeCity.Win.Input.ComboItem
+        Public Sub New(ByVal strContent As String, ByVal objValue As Object, ByVal strDescription As String)
+            MyBase.New(strContent, objValue, strDescription)
         End Sub
     End Class
 
