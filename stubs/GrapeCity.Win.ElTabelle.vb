@@ -241,7 +241,6 @@ Namespace GrapeCity.Win.ElTabelle
         Inherits CellStyleBase
         Public Property Width As Integer = 80
         Public Property Hidden As Boolean
-        Public Property Caption As String = ""
     End Class
 
     Public Class Row
@@ -286,7 +285,6 @@ Namespace GrapeCity.Win.ElTabelle
         Friend MergeRows As Integer = 1
         Friend ReadOnly BorderLines As New Dictionary(Of Borders, BorderLine)
         Public Property Enabled As Boolean = True
-        Public Property Lock As Boolean
 
         Friend Sub New(ByVal objRow As Row, ByVal objColumn As Column)
             m_objRow = objRow
@@ -872,7 +870,7 @@ Namespace GrapeCity.Win.ElTabelle
 
         Private Function P_fncEditable(ByVal objCell As Cell) As Boolean
             If EditType = ElTabelle.EditType.ReadOnly OrElse ViewMode = ElTabelle.ViewMode.Display Then Return False
-            If Not objCell.Enabled OrElse objCell.Lock Then Return False
+            If Not objCell.Enabled Then Return False
             Dim ed As Editor = objCell.Editor
             If TypeOf ed Is LabelEditor Then Return False
             If TypeOf ed Is TextEditor AndAlso DirectCast(ed, TextEditor).ReadOnly Then Return False
@@ -1081,9 +1079,6 @@ Namespace GrapeCity.Win.ElTabelle
             Return intColumn >= 0 AndAlso intRow >= 0
         End Function
 
-        Private m_intSortColumn As Integer = -1
-        Private m_blnSortAscending As Boolean
-
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             MyBase.OnMouseDown(e)
             Me.Focus()
@@ -1103,14 +1098,14 @@ Namespace GrapeCity.Win.ElTabelle
         ''' <summary>Sorts the rows, whole with their Tag and cells, by one column's text.</summary>
         Protected Sub SortRows(ByVal intColumn As Integer, ByVal blnAscending As Boolean)
             P_subEndEdit(True)
-            Dim sorted = m_lstRows.Select(Function(r, i) New With {.Row = r, .Index = i}) _
-                .OrderBy(Function(x) x.Row.Cells(intColumn).Text, StringComparer.Ordinal).ThenBy(Function(x) x.Index).Select(Function(x) x.Row).ToList()
-            If Not blnAscending Then
-                sorted = m_lstRows.Select(Function(r, i) New With {.Row = r, .Index = i}) _
-                    .OrderByDescending(Function(x) x.Row.Cells(intColumn).Text, StringComparer.Ordinal).ThenBy(Function(x) x.Index).Select(Function(x) x.Row).ToList()
-            End If
+            Dim intSign As Integer = If(blnAscending, 1, -1)
+            Dim sorted = m_lstRows.Select(Function(r, i) New With {.Row = r, .Index = i}).ToList()
+            sorted.Sort(Function(a, b)
+                            Dim intOrder As Integer = intSign * String.CompareOrdinal(a.Row.Cells(intColumn).Text, b.Row.Cells(intColumn).Text)
+                            Return If(intOrder <> 0, intOrder, a.Index.CompareTo(b.Index))
+                        End Function)
             m_lstRows.Clear()
-            m_lstRows.AddRange(sorted)
+            m_lstRows.AddRange(sorted.Select(Function(x) x.Row))
             Invalidate()
         End Sub
 

@@ -178,16 +178,10 @@ Namespace GrapeCity.Win.Input
         End Sub
 
         Private Sub P_subInnerEnter(ByVal sender As Object, ByVal e As EventArgs)
-            If HighlightTextOnEnter AndAlso TypeOf m_ctlInner Is TextBox Then
+            If TypeOf m_ctlInner Is TextBox Then
                 Me.BeginInvoke(New MethodInvoker(AddressOf DirectCast(m_ctlInner, TextBox).SelectAll))
             End If
         End Sub
-
-        Protected Overridable ReadOnly Property HighlightTextOnEnter As Boolean
-            Get
-                Return True
-            End Get
-        End Property
 
         Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
             MyBase.OnGotFocus(e)
@@ -630,12 +624,6 @@ Namespace GrapeCity.Win.Input
 
         Public Sub New()
             MyBase.New(New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDown})
-            AddHandler Inner.SelectedIndexChanged, Sub(s, e) Me.OnSelectedIndexChanged(e)
-        End Sub
-
-        Public Event SelectedIndexChanged As EventHandler
-        Protected Overridable Sub OnSelectedIndexChanged(ByVal e As EventArgs)
-            RaiseEvent SelectedIndexChanged(Me, e)
         End Sub
 
         ''' <summary>The list keeps the default font: Mono's drop-down shows no items at other heights.</summary>
