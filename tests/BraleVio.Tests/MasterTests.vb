@@ -196,6 +196,21 @@ Public Class MasterTests
     End Sub
 
     <Fact>
+    Public Sub Company_OpensCompactAndTheSwitchShowsTheFullLayoutAndBack()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        Using frmMain As New frmREG090
+            frmMain.Show()
+            Dim frm As frmMST011 = P_fncOpen(Of frmMST011)(frmMain, "基本情報")
+            Assert.Equal({492, True, "詳細 >>"}, {CObj(frm.Width), frm.btnSwitch.Visible, frm.btnSwitch.Text})
+            frm.btnSwitch.PerformClick()
+            Assert.Equal({784, True, "<< 簡易"}, {CObj(frm.Width), frm.btnSwitch.Visible, frm.btnSwitch.Text})
+            frm.btnSwitch.PerformClick()
+            Assert.Equal({492, True, "詳細 >>"}, {CObj(frm.Width), frm.btnSwitch.Visible, frm.btnSwitch.Text})
+        End Using
+        StopProgram(app)
+    End Sub
+
+    <Fact>
     Public Sub Industry_AddsANewIndustryThroughEdit()
         Dim app As Global.BraleVio.My.MyApplication = StartProgram()
         Dim strList As String = ""
