@@ -736,7 +736,7 @@ Namespace GrapeCity.Win.ElTabelle
                     Next
                 Next
                 For c As Integer = 0 To dt.Columns.Count - 1
-                    If (ColumnHeaders(c, 0).Value & "") = "" Then ColumnHeaders(c, 0).Value = dt.Columns(c).ColumnName
+                    If ColumnHeaders(c, 0).Value Is Nothing Then ColumnHeaders(c, 0).Value = dt.Columns(c).ColumnName
                 Next
                 m_intRedraw = blnRedraw
                 P_subLayout()
@@ -787,6 +787,11 @@ Namespace GrapeCity.Win.ElTabelle
         End Sub
         Public Sub Copy(ByVal objSource As Sheet, ByVal objRange As Range, ByVal objDest As Position, ByVal objMode As DataTransferMode)
             Dim r As Range = objRange.Clip(objSource.MaxColumns, objSource.MaxRows)
+            If r.FirstRow = 0 AndAlso objRange.LastRow >= objSource.MaxRows - 1 Then
+                For col As Integer = r.FirstColumn To Math.Min(r.LastColumn, MaxColumns - 1 - objDest.Column + r.FirstColumn)
+                    m_lstColumns(objDest.Column + col - r.FirstColumn).Hidden = objSource.m_lstColumns(col).Hidden
+                Next
+            End If
             For row As Integer = r.FirstRow To r.LastRow
                 Dim intDestRow As Integer = objDest.Row + row - r.FirstRow
                 If intDestRow >= MaxRows Then Exit For
@@ -842,6 +847,7 @@ Namespace GrapeCity.Win.ElTabelle
         '---------------------------------------------------------------- moving and editing
         Private Sub P_subNextCell()
             Dim col As Integer = m_objActive.Column, row As Integer = m_objActive.Row
+            If row >= MaxRows Then Return
             Do
                 col += 1
                 If col >= MaxColumns Then
@@ -904,6 +910,7 @@ Namespace GrapeCity.Win.ElTabelle
             m_ctlEditor.Bounds = rc
             m_ctlEditor.ImeMode = objCell.ImeMode
             AddHandler m_ctlEditor.KeyDown, AddressOf P_subEditorKeyDown
+            AddHandler m_ctlEditor.PreviewKeyDown, Sub(s, e) e.IsInputKey = e.IsInputKey OrElse e.KeyCode = Keys.Tab
             AddHandler m_ctlEditor.Leave, Sub(s, e) P_subEndEdit(True)
             Me.Controls.Add(m_ctlEditor)
             m_ctlEditor.Focus()
@@ -955,6 +962,11 @@ Namespace GrapeCity.Win.ElTabelle
                     Return True
             End Select
             Return MyBase.IsInputKey(keyData)
+        End Function
+
+        ''' <summary>Every typed character edits the active cell (none is a menu's mnemonic).</summary>
+        Protected Overrides Function IsInputChar(ByVal charCode As Char) As Boolean
+            Return True
         End Function
 
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
@@ -1025,6 +1037,10 @@ Namespace GrapeCity.Win.ElTabelle
                     m_vsb.Value = Math.Min(m_vsb.Maximum, m_intTopRow + 1 + (y - (Me.ClientSize.Height - m_hsb.Height)) \ Math.Max(1, m_intDefaultRowHeight))
                 End If
             End If
+            If m_objActive.Column < m_intLeftColumn Then m_hsb.Value = Math.Max(0, m_objActive.Column)
+            Do While m_intLeftColumn < m_objActive.Column AndAlso m_objActive.Column <= m_hsb.Maximum AndAlso P_fncColumnX(m_objActive.Column + 1) > Me.ClientSize.Width - m_vsb.Width
+                m_hsb.Value = m_intLeftColumn + 1
+            Loop
         End Sub
 
         Private Function P_fncColumnX(ByVal intColumn As Integer) As Integer
@@ -1158,6 +1174,10 @@ Namespace GrapeCity.Win.ElTabelle
                     Next
                     If c = m_objActive.Column AndAlso r = m_objActive.Row AndAlso Me.Focused Then
                         g.DrawRectangle(Pens.Black, rc.X, rc.Y, rc.Width - 2, rc.Height - 2)
+                    End If
+                    If TypeOf objCell.Editor Is CheckBoxEditor Then
+                        ControlPaint.DrawCheckBox(g, rc.X + (rc.Width - 13) \ 2, rc.Y + (rc.Height - 13) \ 2, 13, 13, If(CInt(If(objCell.Value, 0)) = 1, ButtonState.Checked, ButtonState.Normal))
+                        Continue For
                     End If
                     Dim objAlign As AlignHorizontal = If(m_lstRows(r).AlignHorizontal <> AlignHorizontal.Left, m_lstRows(r).AlignHorizontal, objCell.AlignHorizontal)
                     sf.Alignment = If(TypeOf objCell.Editor Is NumberEditor, StringAlignment.Far, If(objAlign = AlignHorizontal.Center, StringAlignment.Center, If(objAlign = AlignHorizontal.Right, StringAlignment.Far, StringAlignment.Near)))

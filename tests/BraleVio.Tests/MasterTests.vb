@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports NPOI.HSSF.UserModel
 
 ''' <summary>The masters: suppliers (frmMST004) with industries (frmMST044), items (frmMST041), company (frmMST011).</summary>
@@ -80,14 +81,31 @@ Public Class MasterTests
             Dim strPath As String = IO.Path.Combine(Environment.CurrentDirectory, "suppliers.xls")
             WhenSaveDialog(strPath)
             frm.btnExcelOutput.PerformClick()
-            Console.WriteLine("MSG " & String.Join(" / ", Messages).Replace(vbCr, " ").Replace(vbLf, " "))
             Using fs As New IO.FileStream(strPath, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim sheet As NPOI.SS.UserModel.ISheet = New HSSFWorkbook(fs).GetSheetAt(0)
+                Dim lstShown = Enumerable.Range(0, frm.eshList.MaxColumns).Where(Function(c) Not frm.eshList.Columns(c).Hidden).Select(Function(c) frm.eshList.ColumnHeaders(c, 0).Caption).ToList()
+                Assert.Equal(lstShown, sheet.GetRow(0).Cells.Select(Function(c) c.StringCellValue))
+                Assert.Equal(lstShown.Count, lstShown.Distinct().Count())
                 Assert.Equal("仕入先コード", sheet.GetRow(0).GetCell(0).StringCellValue)
                 Assert.Equal("0001", sheet.GetRow(1).GetCell(0).StringCellValue)
                 Assert.Equal("東西文具", sheet.GetRow(1).GetCell(1).StringCellValue)
                 Assert.Equal(NPOI.SS.UserModel.BorderStyle.Thin, sheet.GetRow(1).GetCell(0).CellStyle.BorderBottom)
             End Using
+        End Using
+        StopProgram(app)
+    End Sub
+
+    <Fact>
+    Public Sub Supplier_TypedLettersEditTheCellsAndTabMovesOn()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        Using frmMain As New frmREG090
+            frmMain.Show()
+            Dim frm As frmMST004 = P_fncOpen(Of frmMST004)(frmMain, "仕入先")
+            ClickCell(frm.eshList, 1, 0)
+            TypeKeys("SUPA" & vbTab & "sp" & vbCr)
+            Assert.Equal({"SUPA", "sp"}, {frm.eshList(1, 0).Text, frm.eshList(2, 0).Text})
+            Assert.Equal({"該当データが存在しません。"}, Messages)
+            Assert.Equal({"frmMST004"}, frmMain.MdiChildren.Select(Function(f) f.Name))
         End Using
         StopProgram(app)
     End Sub

@@ -215,6 +215,26 @@ Public Class OrderSlipTests
     End Sub
 
     <Fact>
+    Public Sub Lookup_ReturnInAnEmptySupplierListLeavesItAndTheSlipOpen()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        Using frmMain As New frmREG090
+            frmMain.Show()
+            Dim frm As frmREG091 = P_fncOpen(frmMain, "新規入力")
+            Dim blnLookupOpen As Boolean = False
+            WhenShown(Of frmLST000)(Sub(lst)
+                                        PressKey(lst.eshList, Keys.Enter)
+                                        blnLookupOpen = lst.Visible
+                                        lst.btnBack.PerformClick()
+                                    End Sub)
+            frm.btnTradeCd.PerformClick()
+            Assert.True(blnLookupOpen)
+            Assert.Equal({frm}, frmMain.MdiChildren)
+            Assert.True(frm.Visible)
+        End Using
+        StopProgram(app)
+    End Sub
+
+    <Fact>
     Public Sub Register_RefusesASlipWithoutSupplierOrLines()
         Dim app As Global.BraleVio.My.MyApplication = StartProgram()
         AddSupplierAndItems()

@@ -113,6 +113,21 @@ Friend Module TestProgram
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {New KeyEventArgs(objKey)})
     End Sub
 
+    ''' <summary>Types on the keyboard into the focused control: each key down, then its character, as Mono's message loop hands them on.</summary>
+    Friend Sub TypeKeys(ByVal strKeys As String)
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        For Each ch As Char In strKeys
+            For Each intMsg As Integer In {&H100, &H102}
+                Dim ctl As Control = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) P_fncAllControls(f)).First(Function(c) c.Focused)
+                Dim args() As Object = {Message.Create(ctl.Handle, intMsg, New IntPtr(AscW(If(intMsg = &H100, Char.ToUpperInvariant(ch), ch))), IntPtr.Zero)}
+                If CInt(GetType(Control).GetMethod("PreProcessControlMessageInternal", flags, Nothing, {GetType(Message).MakeByRefType()}, Nothing).Invoke(ctl, args)) <> PreProcessControlState.MessageProcessed Then
+                    GetType(Control).GetMethod("WndProc", flags).Invoke(ctl, args)
+                End If
+            Next
+            Application.DoEvents()
+        Next
+    End Sub
+
     ''' <summary>Clicks (or double-clicks) a cell of a grid with the mouse, at the cell's place on the unscrolled grid.</summary>
     Friend Sub ClickCell(ByVal sheet As GrapeCity.Win.ElTabelle.Sheet, ByVal intCol As Integer, ByVal intRow As Integer, Optional ByVal blnDouble As Boolean = False)
         Dim x As Integer = If(sheet.RowHeaders.Visible, sheet.RowHeaders.Width, 0) + 3
