@@ -157,9 +157,13 @@ Namespace DataDynamics.ActiveReports
         Public Sub Draw(ByVal g As Graphics)
             For Each it As PageItem In Items
                 If it.Text IsNot Nothing Then
+                    ' A text is clipped to its box: one of no width shows nothing.
+                    Dim objState As Drawing2D.GraphicsState = g.Save()
+                    g.IntersectClip(it.Bounds)
                     Using sf As New StringFormat With {.Alignment = it.Alignment, .LineAlignment = StringAlignment.Center}
                         g.DrawString(it.Text, If(it.Font, P_objDefaultFont), Brushes.Black, it.Bounds, sf)
                     End Using
+                    g.Restore(objState)
                 ElseIf it.Image IsNot Nothing Then
                     g.DrawImage(it.Image, it.Bounds)
                 ElseIf Not it.Box.IsEmpty Then

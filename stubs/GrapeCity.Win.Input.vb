@@ -154,6 +154,7 @@ Namespace GrapeCity.Win.Input
         Private m_objDisabledBackColor As Color = SystemColors.Control
         Private m_objDisabledForeColor As Color = SystemColors.GrayText
         Private m_blnReadOnly As Boolean
+        Private m_blnEnabled As Boolean = True
         Private m_intMaxLength As Integer
 
         Public Sub New()
@@ -246,6 +247,21 @@ Namespace GrapeCity.Win.Input
                 m_blnReadOnly = value
                 If TypeOf m_ctlInner Is TextBox Then DirectCast(m_ctlInner, TextBox).ReadOnly = value
                 P_subPaintInner()
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The control's own setting, as Windows reports it behind a modal dialog: Mono's ShowDialog
+        ''' sets its owner form's Enabled to False until the dialog closes, and every control on it
+        ''' then reports False.
+        ''' </summary>
+        Public Shadows Property Enabled As Boolean
+            Get
+                Return m_blnEnabled AndAlso (MyBase.Enabled OrElse Not If(Me.TopLevelControl, CType(Me, Control)).Enabled)
+            End Get
+            Set(ByVal value As Boolean)
+                m_blnEnabled = value
+                MyBase.Enabled = value
             End Set
         End Property
 

@@ -26,6 +26,7 @@ Public Class OrderSlipTests
                                                                        lst.eshList.ActivePosition = New Position(0, intItem)
                                                                        lst.btnOk.PerformClick()
                                                                    End Sub)
+                                           dlg.btnMaterialCd.Focus()
                                            dlg.btnMaterialCd.PerformClick()
                                            dlg.inuQuantity.Focus()
                                            dlg.inuQuantity.Value = intQuantities(i)
@@ -80,6 +81,24 @@ Public Class OrderSlipTests
             Assert.Equal("0001 東西文具 東西文具株式会社", QueryValue("SELECT TRADE_CD || ' ' || TRADE_NM || ' ' || FORMAL_NM1 FROM BDT091 WHERE OUT_ORD_NO = '" & strNo & "'"))
             Assert.Equal("1 0001 3 120 360,2 0002 2 1500 3000", P_fncLines(strNo))
             Assert.Equal("3,360", frm.lblSum.Text)
+        End Using
+        StopProgram(app)
+    End Sub
+
+    <Fact>
+    Public Sub Insert_ABlankHeaderClassTakesTheClassOfTheFirstLineAndLocks()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        AddSupplierAndItems()
+        Using frmMain As New frmREG090
+            frmMain.Show()
+            Dim frm As frmREG091 = P_fncOpen(frmMain, "新規入力")
+            P_subPickFirst()
+            frm.btnTradeCd.PerformClick()
+            AddLines(frm, 3)
+            Assert.Equal({"001", "False"}, {frm.icoClassCd.SelectedItem?.Value & "", frm.icoClassCd.Enabled.ToString()})
+            frm.btnReg.PerformClick()
+            Assert.Equal({"登録します。よろしいですか？", "登録しました。"}, Messages)
+            Assert.Equal("001", QueryValue("SELECT CLASS_CD FROM BDT092 WHERE OUT_ORD_NO = '" & frm.iedOutOrdNo.Text & "'"))
         End Using
         StopProgram(app)
     End Sub

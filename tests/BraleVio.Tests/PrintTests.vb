@@ -1,3 +1,4 @@
+Imports System.Drawing
 ''' <summary>Printing an order slip: frmREG091_02, the preview frmRPT000 and the report rptREG091.</summary>
 Public Class PrintTests
 
@@ -5,6 +6,15 @@ Public Class PrintTests
         Dim rpt As New rptREG091
         Assert.True(rpt.G_fncRunDocument(New NoStructure With {.strNo1 = strNo, .strNo2 = "FAX送信", .bytMode1 = bytConfirmation}, "", "注文書"))
         Return rpt.Document.Pages
+    End Function
+
+    Private Shared Function P_fncPicture(ByVal page As DataDynamics.ActiveReports.Page) As Byte()
+        Using bmp As New Bitmap(827, 1169), g As Graphics = Graphics.FromImage(bmp), ms As New IO.MemoryStream
+            g.Clear(Color.White)
+            page.Draw(g)
+            bmp.Save(ms, Imaging.ImageFormat.Png)
+            Return ms.ToArray()
+        End Using
     End Function
 
     <Fact>
@@ -27,6 +37,10 @@ Public Class PrintTests
             Assert.Equal(2, pages.Count)
             Assert.Contains("注文請書", pages(1).Texts())
             Assert.Contains("貴社発注No（" & strNo & "）に基づき、以下の通りご注文お請けいたします。", pages(1).Texts())
+            ' The zero-width 担当 label prints nothing: the page looks the same without it.
+            Dim bytPrinted() As Byte = P_fncPicture(pages(1))
+            pages(1).Items.RemoveAll(Function(i) i.Text = "担当")
+            Assert.Equal(bytPrinted, P_fncPicture(pages(1)))
         End Using
         StopProgram(app)
     End Sub
