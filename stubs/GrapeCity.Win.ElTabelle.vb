@@ -787,9 +787,11 @@ Namespace GrapeCity.Win.ElTabelle
         End Sub
         Public Sub Copy(ByVal objSource As Sheet, ByVal objRange As Range, ByVal objDest As Position, ByVal objMode As DataTransferMode)
             Dim r As Range = objRange.Clip(objSource.MaxColumns, objSource.MaxRows)
-            If r.FirstRow = 0 AndAlso objRange.LastRow >= objSource.MaxRows - 1 Then
-                For col As Integer = r.FirstColumn To Math.Min(r.LastColumn, MaxColumns - 1 - objDest.Column + r.FirstColumn)
-                    m_lstColumns(objDest.Column + col - r.FirstColumn).Hidden = objSource.m_lstColumns(col).Hidden
+            If r.FirstRow = 0 AndAlso r.LastRow = objSource.MaxRows - 1 Then
+                For col As Integer = r.FirstColumn To r.LastColumn
+                    Dim intDestCol As Integer = objDest.Column + col - r.FirstColumn
+                    If intDestCol >= MaxColumns Then Exit For
+                    m_lstColumns(intDestCol).Hidden = objSource.m_lstColumns(col).Hidden
                 Next
             End If
             For row As Integer = r.FirstRow To r.LastRow

@@ -116,13 +116,13 @@ Friend Module TestProgram
     ''' <summary>Types on the keyboard into the focused control: each key down, then its character, as Mono's message loop hands them on.</summary>
     Friend Sub TypeKeys(ByVal strKeys As String)
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim mthPreProcess As MethodInfo = GetType(Control).GetMethod("PreProcessControlMessageInternal", flags, Nothing, {GetType(Message).MakeByRefType()}, Nothing)
+        Dim mthWndProc As MethodInfo = GetType(Control).GetMethod("WndProc", flags)
         For Each ch As Char In strKeys
             For Each intMsg As Integer In {&H100, &H102}
                 Dim ctl As Control = Application.OpenForms.Cast(Of Form).SelectMany(Function(f) P_fncAllControls(f)).First(Function(c) c.Focused)
                 Dim args() As Object = {Message.Create(ctl.Handle, intMsg, New IntPtr(AscW(If(intMsg = &H100, Char.ToUpperInvariant(ch), ch))), IntPtr.Zero)}
-                If CInt(GetType(Control).GetMethod("PreProcessControlMessageInternal", flags, Nothing, {GetType(Message).MakeByRefType()}, Nothing).Invoke(ctl, args)) <> PreProcessControlState.MessageProcessed Then
-                    GetType(Control).GetMethod("WndProc", flags).Invoke(ctl, args)
-                End If
+                If CInt(mthPreProcess.Invoke(ctl, args)) <> PreProcessControlState.MessageProcessed Then mthWndProc.Invoke(ctl, args)
             Next
             Application.DoEvents()
         Next
