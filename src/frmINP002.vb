@@ -101,7 +101,7 @@ Public Class frmINP002
                 iedFormalNm2.Focus()
                 Exit Sub '後続処理中断
             End If
-            If blnNeed = (iedFormalNm3.Text = "" And iedFormalNm2.BackColor = G_stcUserInfo.objNeedColor) Then
+            If blnNeed = (iedFormalNm3.Text = "" And iedFormalNm3.BackColor = G_stcUserInfo.objNeedColor) Then
                 strMsg = lblFormalNm3.Text & "を入力してください。"
                 Call G_fncMsgBox(strMsg, vbExclamation, My.Application.Info.Title)
                 iedFormalNm3.Focus()

@@ -118,37 +118,37 @@ Public Class frmINP006
                 ' A field is required only when its background has the need colour. The first
                 ' empty required field, checked in screen order, gets focus and the dialog stays
                 ' open.
-                G_fncMsgBox("strTitleを入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                G_fncMsgBox(lblZipCd.Text & "を入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
                 imaZipCd.Focus()
                 Exit Sub
 
             ElseIf blnSetFlg = (iedAddress1.Text = "" And iedAddress1.BackColor = G_stcUserInfo.objNeedColor) Then
-                G_fncMsgBox("strTitleを入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                G_fncMsgBox(lblAddress1.Text & "を入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
                 iedAddress1.Focus()
                 Exit Sub
 
             ElseIf blnSetFlg = (iedAddress2.Text = "" And iedAddress2.BackColor = G_stcUserInfo.objNeedColor) Then
-                G_fncMsgBox("strTitleを入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                G_fncMsgBox(lblAddress2.Text & "を入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
                 iedAddress2.Focus()
                 Exit Sub
 
             ElseIf blnSetFlg = (iedAddress3.Text = "" And iedAddress3.BackColor = G_stcUserInfo.objNeedColor) Then
-                G_fncMsgBox("strTitleを入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                G_fncMsgBox(lblAddress3.Text & "を入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
                 iedAddress3.Focus()
                 Exit Sub
 
             ElseIf blnSetFlg = (iedTel.Text = "" And iedTel.BackColor = G_stcUserInfo.objNeedColor) Then
-                G_fncMsgBox("strTitleを入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                G_fncMsgBox(lblTel.Text & "を入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
                 iedTel.Focus()
                 Exit Sub
 
             ElseIf blnSetFlg = (iedFax.Text = "" And iedFax.BackColor = G_stcUserInfo.objNeedColor) Then
-                G_fncMsgBox("strTitleを入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                G_fncMsgBox(lblFax.Text & "を入力してください。", MsgBoxStyle.Exclamation, My.Application.Info.Title)
 
                 iedFax.Focus()
                 Exit Sub

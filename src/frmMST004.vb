@@ -537,9 +537,13 @@ Public Class frmMST004
             eshList.Columns(20).Hidden = True
 
             ' The export runs with redraw on and the text columns visible in place of the editor
-            ' columns. The swap is reversed right after the export.
+            ' columns. The swap is reversed in Finally, also when the export failed.
             eshList.Redraw = True
             G_fncExcelOutput(eshList, P_fncGetMasterExcelName)
+
+        Catch ex As Exception
+            G_fncMsgBox(Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
+        Finally
             eshList.Redraw = False
 
             '非表示列を非表示にする
@@ -556,9 +560,6 @@ Public Class frmMST004
             eshList.Columns(18).Hidden = False
             eshList.Columns(20).Hidden = False
 
-        Catch ex As Exception
-            G_fncMsgBox(Text & "でエラーが発生しました。" & vbCrLf & "内容：" & ex.Message, MsgBoxStyle.Critical, My.Application.Info.Title)
-        Finally
             eshList.Redraw = True
             Me.Cursor = Cursors.Default
         End Try

@@ -525,8 +525,8 @@ Public Class frmMST011
             '----------------------------------------------------
             '-- ショートカットキー
             Dim arrRunKey(0) As Integer
-            arrRunKey(0) = KeyAction.CellLeft
-            ' Return is bound to the single KeyAction.CellLeft.
+            arrRunKey(0) = KeyAction.NextCellWithWrap
+            ' Return is bound to the single KeyAction.NextCellWithWrap.
             eshSheet.ShortCuts.Add(Keys.Return, arrRunKey)
 
             '-- 行・列数
@@ -896,7 +896,8 @@ Public Class frmMST011
             strSQL = New System.Text.StringBuilder
 
             ' Only rows with a start date are inserted. The rate is appended unquoted as the cell
-            ' value, which the number editor limits to 0–999.99 with two decimals.
+            ' value, which the number editor limits to 0–999.99 with two decimals; an empty rate
+            ' is stored as NULL.
             For intRowsCnt As Integer = 0 To Me.eshList.MaxRows - 1
                 If Me.eshList(LIST_COL_NO.START_DT, intRowsCnt).Value Is Nothing Then
                     Continue For
@@ -916,7 +917,7 @@ Public Class frmMST011
                 strSQL.Append(vbNewLine).Append("( ")
 
                 strSQL.Append(vbNewLine).Append("     ").Append(UtilDate.ToSql(Me.eshList(LIST_COL_NO.START_DT, intRowsCnt).Value, SqlDateMember.Date))
-                strSQL.Append(vbNewLine).Append("    ,").Append(Me.eshList(LIST_COL_NO.TAX_RATE, intRowsCnt).Value)
+                strSQL.Append(vbNewLine).Append("    ,").Append(UtilString.NVL(Me.eshList(LIST_COL_NO.TAX_RATE, intRowsCnt).Value, "NULL"))
 
                 strSQL.Append(vbNewLine).Append("    ,NOW()")
                 strSQL.Append(vbNewLine).Append("    ,").Append(UtilString.ToSql(G_stcUserInfo.strUserCd))

@@ -560,16 +560,6 @@ Public Class frmMST041
             modBaseFunction.G_fncExcelOutput( _
             eshList, P_fncGetMasterExcelName)
 
-            ''一時的に設定した列を隠す
-            eshList.Redraw = False
-            ' Restore the normal layout: code columns visible, name columns hidden.
-            eshList.Columns(LIST_COL_NO.CLASS_CD).Hidden = False
-            eshList.Columns(LIST_COL_NO.CLASS_NM).Hidden = True
-            eshList.Columns(LIST_COL_NO.UNIT).Hidden = False
-            eshList.Columns(LIST_COL_NO.UNIT_NM).Hidden = True
-            eshList.Columns(LIST_COL_NO.UNSETTLE_FLG).Hidden = False
-            eshList.Columns(LIST_COL_NO.UNSETTLE_FLG_NM).Hidden = True
-
         Catch ex As Exception
             ''エラー処理
             modBaseFunction.G_fncMsgBox( _
@@ -579,6 +569,16 @@ Public Class frmMST041
                 My.Application.Info.Title)
 
         Finally
+            ''一時的に設定した列を隠す
+            eshList.Redraw = False
+            ' Restore the normal layout: code columns visible, name columns hidden, also when the
+            ' export failed.
+            eshList.Columns(LIST_COL_NO.CLASS_CD).Hidden = False
+            eshList.Columns(LIST_COL_NO.CLASS_NM).Hidden = True
+            eshList.Columns(LIST_COL_NO.UNIT).Hidden = False
+            eshList.Columns(LIST_COL_NO.UNIT_NM).Hidden = True
+            eshList.Columns(LIST_COL_NO.UNSETTLE_FLG).Hidden = False
+            eshList.Columns(LIST_COL_NO.UNSETTLE_FLG_NM).Hidden = True
             eshList.Redraw = True
             Me.Cursor = Cursors.Default
 

@@ -421,10 +421,11 @@ DISPLAY:
                     If eshList.Item(LIST_COL_NO.ZIP_CD, intRow).Value Is Nothing = False Then
 
                         ' Copies the formatted text of the visible zip into the hidden column,
-                        ' which the export shows in its place. Only rows that have a zip are
-                        ' copied.
+                        ' which the export shows in its place. A row without a zip gets an empty
+                        ' hidden column.
                         .Item(LIST_COL_NO.HIDE_ZIP_CD, intRow).Text = .Item(LIST_COL_NO.ZIP_CD, intRow).Text
-
+                    Else
+                        .Item(LIST_COL_NO.HIDE_ZIP_CD, intRow).Text = ""
                     End If
 
                 Next

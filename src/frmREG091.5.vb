@@ -474,6 +474,7 @@ Partial Public Class frmREG091
             rngMarge = Nothing
 
             eshDetail.Redraw = True
+            P_fncDetailSheetFormat = True
         Catch ex As Exception
             Throw
         End Try

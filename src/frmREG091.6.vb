@@ -170,6 +170,7 @@ Partial Public Class frmREG091 : Inherits frmBase
             If blnRedraw = True Then
                 eshDetail.Redraw = True
             End If
+            F_fncSetOutOrdDetail = True
         Catch
             Throw
         End Try
@@ -226,12 +227,9 @@ Partial Public Class frmREG091 : Inherits frmBase
             Dim strSQL As New Text.StringBuilder
 
             'SQLの編集
-            strSQL.Append(" SELECT BMT015.INDUSTRY_CD ")
+            strSQL.Append(" SELECT BMT071.INDUSTRY_CD ")
             strSQL.Append(" FROM   BMT071 ")
-            strSQL.Append(" WHERE  KIND_CD = 'CLASS' ")
-            ' An item must be selected in icoClassCd, because SelectedItem.Value is read without a
-            ' check.
-            strSQL.Append(" AND    CODE = " & ToSql(icoClassCd.SelectedItem.Value))
+            strSQL.Append(" WHERE  TRADE_CD = " & ToSql(strTradeCd))
             strSQL.Append(" ORDER BY INDUSTRY_CD ")
 
             'SQL実行

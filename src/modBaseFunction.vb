@@ -108,7 +108,7 @@ Module modBaseFunction
     End Function
 
     ''' <summary>
-    ''' Shows or hides each direct child of objArgs; objArgs keeps its own Visible value.
+    ''' Shows or hides each child of objArgs, nested ones too; objArgs keeps its own Visible value.
     ''' </summary>
     Public Function G_fncControlVisible(ByRef objArgs As Control, ByRef blnVisible As Boolean) As Boolean
         Try
@@ -119,7 +119,7 @@ Module modBaseFunction
 
                 c.Visible = blnVisible
                 If c.HasChildren Then
-                    G_fncClearControl(c)
+                    G_fncControlVisible(c, blnVisible)
                 End If
             Next
 
@@ -1772,7 +1772,7 @@ Module modBaseFunction
             ' still refers to the source grid's numbering. A value of 0 or less leaves that side
             ' untouched; G_fncExcelOutput passes -1 for both sides.
             If (intRightColumn > 0) And (intRightColumn < eshXls.MaxColumns - 1) Then
-                eshXls.RemoveColumn(intRightColumn + 1, eshXls.MaxColumns - intRightColumn)
+                eshXls.RemoveColumn(intRightColumn + 1, eshXls.MaxColumns - intRightColumn - 1)
             End If
 
             If (intLeftColumn > 0) And (intLeftColumn <= eshXls.MaxColumns - 1) Then

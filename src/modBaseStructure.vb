@@ -481,11 +481,16 @@ Public Module modBaseStructure
             strNameNm = ""          '名称表示名
             strSubCodeNm = ""       '副コード表示名
             strSubNameNm = ""       '副コード名称
+            strClassCodeNm = ""     'ユーザー分類表示名
+            strClassNameNm = ""     'ユーザー分類名称表示名
             strTableNm = ""         'テーブル名
+            strSubTableNm = ""      '副テーブル名
             strCodeColNm = ""       'コード列名前
             strNameColNm = ""       '名称列名前
             strSubCodeColNm = ""    '副コード列名前
             strSubNameColNm = ""    '副コード名称列名前
+            strClassCodeColNm = ""  'ユーザー分類列名前
+            strClassNameColNm = ""  'ユーザー分類名称列名前
             ' After Clear the delete-flag column is shown, because this flag defaults to True
             ' while every text member defaults to "".
             blnDelFlg = True        '削除フラグ列表示フラグ

@@ -42,7 +42,6 @@ Namespace GrapeCity.Win.ElTabelle
     End Enum
     Public Enum KeyAction
         None = 0
-        CellLeft = 1
         ColumnTextCut = 2
         NextCellWithWrap = 12
     End Enum
@@ -837,8 +836,6 @@ Namespace GrapeCity.Win.ElTabelle
         ''' <summary>Runs a key action on the active cell.</summary>
         Public Sub KeyAction(ByVal objAction As KeyAction)
             Select Case objAction
-                Case ElTabelle.KeyAction.CellLeft
-                    If m_objActive.Column > 0 Then P_subMoveTo(New Position(m_objActive.Column - 1, m_objActive.Row))
                 Case ElTabelle.KeyAction.ColumnTextCut
                     If ActiveCell IsNot Nothing AndAlso P_fncEditable(ActiveCell) Then ActiveCell.Text = ""
                 Case ElTabelle.KeyAction.NextCellWithWrap

@@ -110,6 +110,31 @@ Public Class MasterTests
         StopProgram(app)
     End Sub
 
+    <Fact>
+    Public Sub ExcelOutput_ThatFailsLeavesTheItemAndSupplierGridsAsShown()
+        Dim app As Global.BraleVio.My.MyApplication = StartProgram()
+        AddSupplierAndItems()
+        Using frmMain As New frmREG090
+            frmMain.Show()
+            Dim strPath As String = IO.Path.Combine(Environment.CurrentDirectory, "in-use.xls")
+            Using fs As New IO.FileStream(strPath, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.None)
+                Dim frmItem As frmMST041 = P_fncOpen(Of frmMST041)(frmMain, "発注品目")
+                WhenSaveDialog(strPath)
+                frmItem.btnExcelOutput.PerformClick()
+                Assert.Contains("でエラーが発生しました。", Messages.Last())
+                Assert.Equal({False, True}, {frmItem.eshList.Columns(2).Hidden, frmItem.eshList.Columns(3).Hidden})
+                frmItem.Close()
+
+                Dim frmSupplier As frmMST004 = P_fncOpen(Of frmMST004)(frmMain, "仕入先")
+                WhenSaveDialog(strPath)
+                frmSupplier.btnExcelOutput.PerformClick()
+                Assert.Contains("でエラーが発生しました。", Messages.Last())
+                Assert.Equal({False, True}, {frmSupplier.eshList.Columns(7).Hidden, frmSupplier.eshList.Columns(8).Hidden})
+            End Using
+        End Using
+        StopProgram(app)
+    End Sub
+
     ''' <summary>Fills row intRow of the item grid for supplier 0001, of class strClass (display text).</summary>
     Private Shared Sub P_subFillItem(ByVal frm As frmMST041, ByVal intRow As Integer, ByVal strClass As String)
         With frm.eshList
@@ -197,11 +222,14 @@ Public Class MasterTests
             PressKey(frm.eshList, Keys.Down)
             frm.eshList(0, 4).Text = Today.AddDays(-1).ToString("yyyy/MM/dd")
             frm.eshList(1, 4).Text = "12"
+            PressKey(frm.eshList, Keys.Down)
+            frm.eshList(0, 5).Text = Today.AddDays(-30).ToString("yyyy/MM/dd")
             frm.btnReg.PerformClick()
             Assert.Equal({"登録します。よろしいですか？", "登録しました。"}, Messages)
+            Assert.True(IsDBNull(QueryValue("SELECT TAX_RATE FROM BMT014 WHERE START_DT = '" & Today.AddDays(-30).ToString("yyyy-MM-dd") & " 00:00:00'")))
             Assert.Equal("北斗商事株式会社 20 1", QueryValue("SELECT COMPANY_NM || ' ' || SETTLE_D || ' ' || TAX_ROUND FROM BMT011 WHERE COMPANY_CD = '*'"))
             Assert.Equal("山田", QueryValue("SELECT USER_NM FROM BMT001 WHERE USER_CD = '999'"))
-            Assert.Equal(5L, QueryValue("SELECT COUNT(*) FROM BMT014"))
+            Assert.Equal(6L, QueryValue("SELECT COUNT(*) FROM BMT014"))
             frm.Close()
 
             Dim strNo As String = OrderSlipTests.WriteSlip(frmMain).iedOutOrdNo.Text
