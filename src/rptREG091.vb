@@ -288,7 +288,7 @@ Public Class rptREG091
     Private Sub rptREG091_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
         Try
             Dim L_intDetailCntS As Integer = 0  '配列要素数カウント
-            Dim L_strL_lateTrade As String = ""
+            Dim L_strMemoLine As String = ""
             Dim L_strArrayMemo() As String = Nothing    '配列表Index変数宣言
             Dim L_lngArrayCount As Integer = 0
             Dim L_strAddress1 As String = ""
@@ -711,11 +711,11 @@ Public Class rptREG091
                                             UtilString.AlkaNika("", !BMT043_RECEIVE_ADDRESS2, 0) & _
                                             UtilString.AlkaNika("", !BMT043_RECEIVE_ADDRESS3, 0)
                         End If
-                        L_strL_lateTrade = !BDT092_CATALOG & ""
-                        If L_strL_lateTrade <> "" Then
+                        L_strMemoLine = !BDT092_CATALOG & ""
+                        If L_strMemoLine <> "" Then
                             '配列要素数再設定
                             ReDim Preserve L_strArrayMemo(L_lngArrayCount)
-                            L_strArrayMemo(L_lngArrayCount) = L_strL_lateTrade
+                            L_strArrayMemo(L_lngArrayCount) = L_strMemoLine
                             L_lngArrayCount = L_lngArrayCount + 1
                         End If
 
@@ -731,26 +731,26 @@ Public Class rptREG091
                         L_lngArrayCount = L_lngArrayCount + 1
 
                         '配列要素数再設定
-                        L_strL_lateTrade = Trim(L_strAddress2 & L_strAddress1)
-                        If L_strL_lateTrade <> "" Then
+                        L_strMemoLine = Trim(L_strAddress2 & L_strAddress1)
+                        If L_strMemoLine <> "" Then
                             ReDim Preserve L_strArrayMemo(L_lngArrayCount)
-                            L_strArrayMemo(L_lngArrayCount) = L_strL_lateTrade
+                            L_strArrayMemo(L_lngArrayCount) = L_strMemoLine
                             L_lngArrayCount = L_lngArrayCount + 1
                         End If
 
                         '配列要素数再設定
-                        L_strL_lateTrade = Trim(L_strAddress5 & IIf(IsDBNull(!BDT092_RECEIVE_NM), "", "  【引取場所】" & !BDT092_RECEIVE_NM) & "")
-                        If L_strL_lateTrade <> "" Then
+                        L_strMemoLine = Trim(L_strAddress5 & IIf(IsDBNull(!BDT092_RECEIVE_NM), "", "  【引取場所】" & !BDT092_RECEIVE_NM) & "")
+                        If L_strMemoLine <> "" Then
                             ReDim Preserve L_strArrayMemo(L_lngArrayCount)
-                            L_strArrayMemo(L_lngArrayCount) = L_strL_lateTrade
+                            L_strArrayMemo(L_lngArrayCount) = L_strMemoLine
                             L_lngArrayCount = L_lngArrayCount + 1
                         End If
 
                         '配列要素数再設定
-                        L_strL_lateTrade = Trim(L_strAddress4 & L_strAddress3)
-                        If L_strL_lateTrade <> "" Then
+                        L_strMemoLine = Trim(L_strAddress4 & L_strAddress3)
+                        If L_strMemoLine <> "" Then
                             ReDim Preserve L_strArrayMemo(L_lngArrayCount)
-                            L_strArrayMemo(L_lngArrayCount) = L_strL_lateTrade
+                            L_strArrayMemo(L_lngArrayCount) = L_strMemoLine
                             L_lngArrayCount = L_lngArrayCount + 1
                         End If
 
