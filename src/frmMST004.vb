@@ -758,7 +758,7 @@ Public Class frmMST004
 
         Try
             'Enter キー押下時の移動の設定
-            Dim alngShortCuts() As Integer = {12}
+            Dim alngShortCuts() As Integer = {KeyAction.NextCellWithWrap}
             eshList.ShortCuts.Add(Keys.Enter, alngShortCuts)
 
             eshList.AllowClipboard = True

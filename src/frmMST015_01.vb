@@ -459,7 +459,7 @@ Public Class frmMST015_01
 
             '短縮キーの設定（Enter）
             shoCol = New Integer(0) {}
-            shoCol(0) = 12
+            shoCol(0) = KeyAction.NextCellWithWrap
             eshList.ShortCuts.Add(Keys.Return, shoCol)
 
             'シート内での直接貼り付けの許可

@@ -876,7 +876,7 @@ Public Class frmMST041
         Try
             ''***** シート初期設定 *****
             ''シートにショートカットキーを設定する
-            Dim IntArrEnter() As Integer = {12}
+            Dim IntArrEnter() As Integer = {GrapeCity.Win.ElTabelle.KeyAction.NextCellWithWrap}
             eshList.ShortCuts.Add(Keys.Enter, IntArrEnter)
 
             ''コピー／貼り付けの有効化

@@ -481,7 +481,7 @@ DISPLAY:
             ' エンターキーでのカーソル移動設定
             Dim ary(0) As Integer
 
-            ary(0) = 12
+            ary(0) = GrapeCity.Win.ElTabelle.KeyAction.NextCellWithWrap
 
             eshSheet.ShortCuts.Add(Keys.Return, ary)
 

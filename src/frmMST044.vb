@@ -566,7 +566,7 @@ Public Class frmMST044
     Private Function P_fncSheetFormat() As Boolean
         Try
             '' 一覧にCtrl + Enterを追加
-            Dim shortCut() As Integer = New Integer() {12}        ' コピーした時になぜか先頭が削られているので、Dummyで１件追加
+            Dim shortCut() As Integer = New Integer() {KeyAction.NextCellWithWrap}        ' コピーした時になぜか先頭が削られているので、Dummyで１件追加
             eshList.ShortCuts.Add(Keys.Return, shortCut)
             eshList.AllowClipboard = True
 

@@ -21,7 +21,7 @@ Partial Public Class frmREG091 : Inherits frmBase
                 ' Each order line takes three grid rows, so with MaxRows = 6 the new line starts
                 ' at row 6 and MaxRows becomes 9.
                 intRow = eshDetail.MaxRows
-                eshDetail.MaxRows = intRow + 3
+                eshDetail.MaxRows = intRow + LIST_COL_NO.DETAIL_ROW_CNT
             End If
 
             '分類（MMT030）
@@ -56,87 +56,87 @@ Partial Public Class frmREG091 : Inherits frmBase
 
 
             '数量、金額、消費税率の型をセット
-            eshDetail.Item(0, intRow).Editor = typTextEditor
-            eshDetail.Item(1, intRow).Editor = typTextEditor
-            eshDetail.Item(2, intRow).Editor = typTextEditor
-            eshDetail.Item(3, intRow).Editor = typTextEditor
-            eshDetail.Item(4, intRow).Editor = typTextEditor
-            eshDetail.Item(0, intRow).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.MATERIAL_CD, intRow).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.MATERIAL_NM, intRow).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.DELIVERY_PLACE, intRow).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.DELIVERY_DT, intRow).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.DELIVERY_MEMO, intRow).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.MATERIAL_CD, intRow).Editor = typTextEditor
 
-            eshDetail.Item(5, intRow + 1).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.UNIT_PRICE, intRow + 1).Editor = typTextEditor
             ' Quantity, unit price and price get the number editor so that their Value is numeric.
             ' The negative checks further down compare that Value against zero.
-            eshDetail.Item(3, intRow + 1).Editor = ednNumber
-            eshDetail.Item(4, intRow + 1).Editor = typTextEditor
-            eshDetail.Item(5, intRow + 1).Editor = ednNumber
-            eshDetail.Item(6, intRow + 1).Editor = ednNumber
-            eshDetail.Item(0, intRow + 2).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.QUANTITY, intRow + 1).Editor = ednNumber
+            eshDetail.Item(LIST_COL_NO.UNIT, intRow + 1).Editor = typTextEditor
+            eshDetail.Item(LIST_COL_NO.UNIT_PRICE, intRow + 1).Editor = ednNumber
+            eshDetail.Item(LIST_COL_NO.PRICE, intRow + 1).Editor = ednNumber
+            eshDetail.Item(LIST_COL_NO.DETAIL_MEMO, intRow + 2).Editor = typTextEditor
 
             'データをセットする
-            eshDetail.Item(0, intRow).Text = stcOutOrdDetail.strMaterialCd
-            eshDetail.Item(1, intRow).Text = stcOutOrdDetail.strMaterialNm
-            eshDetail.Item(2, intRow).Text = stcOutOrdDetail.strDeliveryPlace
-            eshDetail.Item(3, intRow).Text = stcOutOrdDetail.strDeliveryDt
-            eshDetail.Item(4, intRow).Text = stcOutOrdDetail.strDeliveryMemo
+            eshDetail.Item(LIST_COL_NO.MATERIAL_CD, intRow).Text = stcOutOrdDetail.strMaterialCd
+            eshDetail.Item(LIST_COL_NO.MATERIAL_NM, intRow).Text = stcOutOrdDetail.strMaterialNm
+            eshDetail.Item(LIST_COL_NO.DELIVERY_PLACE, intRow).Text = stcOutOrdDetail.strDeliveryPlace
+            eshDetail.Item(LIST_COL_NO.DELIVERY_DT, intRow).Text = stcOutOrdDetail.strDeliveryDt
+            eshDetail.Item(LIST_COL_NO.DELIVERY_MEMO, intRow).Text = stcOutOrdDetail.strDeliveryMemo
 
             ' The section name spans columns 5 and 6 of the first row.
-            Dim rngRange As New GrapeCity.Win.ElTabelle.Range(5, intRow, 6, intRow)
+            Dim rngRange As New GrapeCity.Win.ElTabelle.Range(LIST_COL_NO.CON_SECTION_NM, intRow, LIST_COL_NO.CON_SECTION_NM2, intRow)
             eshDetail.Merge(rngRange)
-            eshDetail.Item(5, intRow).Text = stcOutOrdDetail.strConSectionNm
-            eshDetail.Item(7, intRow).Text = stcOutOrdDetail.strClassCd
-            eshDetail.Item(8, intRow).Text = stcOutOrdDetail.strConSectionCd
-            eshDetail.Item(9, intRow).Value = stcOutOrdDetail.lngOutDetailNo
-            eshDetail.Item(10, intRow).Value = stcOutOrdDetail.intAddressId
-            eshDetail.Item(11, intRow).Text = stcOutOrdDetail.strAddressCd
+            eshDetail.Item(LIST_COL_NO.CON_SECTION_NM, intRow).Text = stcOutOrdDetail.strConSectionNm
+            eshDetail.Item(LIST_COL_NO.CLASS_CD, intRow).Text = stcOutOrdDetail.strClassCd
+            eshDetail.Item(LIST_COL_NO.CON_SECTION_CD, intRow).Text = stcOutOrdDetail.strConSectionCd
+            eshDetail.Item(LIST_COL_NO.OUT_DETAIL_NO, intRow).Value = stcOutOrdDetail.lngOutDetailNo
+            eshDetail.Item(LIST_COL_NO.ADDRESS_ID, intRow).Value = stcOutOrdDetail.intAddressId
+            eshDetail.Item(LIST_COL_NO.ADDRESS_CD, intRow).Text = stcOutOrdDetail.strAddressCd
             ' An empty receive date leaves the cell with no value instead of an empty string.
             If stcOutOrdDetail.strReceiveDt <> "" Then
-                eshDetail.Item(12, intRow).Value = stcOutOrdDetail.strReceiveDt
+                eshDetail.Item(LIST_COL_NO.RECEIVE_DT, intRow).Value = stcOutOrdDetail.strReceiveDt
             Else
-                eshDetail.Item(12, intRow).Value = Nothing
+                eshDetail.Item(LIST_COL_NO.RECEIVE_DT, intRow).Value = Nothing
             End If
 
-            eshDetail.Item(13, intRow).Value = stcOutOrdDetail.intReceiveKindId
-            eshDetail.Item(14, intRow).Text = stcOutOrdDetail.strReceiveCd
-            eshDetail.Item(15, intRow).Value = stcOutOrdDetail.strReceiveNm
+            eshDetail.Item(LIST_COL_NO.RECEIVE_KIND_ID, intRow).Value = stcOutOrdDetail.intReceiveKindId
+            eshDetail.Item(LIST_COL_NO.RECEIVE_CD, intRow).Text = stcOutOrdDetail.strReceiveCd
+            eshDetail.Item(LIST_COL_NO.RECEIVE_NM, intRow).Value = stcOutOrdDetail.strReceiveNm
 
             ' The second row holds the catalog text (merged across columns 0 to 2), then quantity,
             ' unit, unit price and price.
-            rngRange = New GrapeCity.Win.ElTabelle.Range(0, intRow + 1, 2, intRow + 1)
+            rngRange = New GrapeCity.Win.ElTabelle.Range(LIST_COL_NO.CATALOG, intRow + 1, LIST_COL_NO.CATALOG3, intRow + 1)
             eshDetail.Merge(rngRange)
-            eshDetail.Item(0, intRow + 1).Text = stcOutOrdDetail.strCatalog
-            eshDetail.Item(3, intRow + 1).Text = stcOutOrdDetail.intQuantity
-            eshDetail.Item(4, intRow + 1).Text = stcOutOrdDetail.strUnit
-            eshDetail.Item(5, intRow + 1).Text = stcOutOrdDetail.dblUnitPrice
-            eshDetail.Item(6, intRow + 1).Text = stcOutOrdDetail.lngPrice
+            eshDetail.Item(LIST_COL_NO.CATALOG, intRow + 1).Text = stcOutOrdDetail.strCatalog
+            eshDetail.Item(LIST_COL_NO.QUANTITY, intRow + 1).Text = stcOutOrdDetail.intQuantity
+            eshDetail.Item(LIST_COL_NO.UNIT, intRow + 1).Text = stcOutOrdDetail.strUnit
+            eshDetail.Item(LIST_COL_NO.UNIT_PRICE, intRow + 1).Text = stcOutOrdDetail.dblUnitPrice
+            eshDetail.Item(LIST_COL_NO.PRICE, intRow + 1).Text = stcOutOrdDetail.lngPrice
 
 
             ' These cells are disabled further down, so DisabledForeColor is the color that is
             ' actually shown. Negative quantities and prices are drawn in red.
-            If eshDetail.Item(3, intRow + 1).Value < 0 Then
-                eshDetail.Item(3, intRow + 1).DisabledForeColor = Color.Red
+            If eshDetail.Item(LIST_COL_NO.QUANTITY, intRow + 1).Value < 0 Then
+                eshDetail.Item(LIST_COL_NO.QUANTITY, intRow + 1).DisabledForeColor = Color.Red
             Else
-                eshDetail.Item(3, intRow + 1).DisabledForeColor = Color.Black
+                eshDetail.Item(LIST_COL_NO.QUANTITY, intRow + 1).DisabledForeColor = Color.Black
             End If
 
-            If eshDetail.Item(6, intRow + 1).Value < 0 Then
-                eshDetail.Item(6, intRow + 1).DisabledForeColor = Color.Red
+            If eshDetail.Item(LIST_COL_NO.PRICE, intRow + 1).Value < 0 Then
+                eshDetail.Item(LIST_COL_NO.PRICE, intRow + 1).DisabledForeColor = Color.Red
             Else
-                eshDetail.Item(6, intRow + 1).DisabledForeColor = Color.Black
+                eshDetail.Item(LIST_COL_NO.PRICE, intRow + 1).DisabledForeColor = Color.Black
             End If
 
             ' The third row is one merged cell across columns 0 to 6 for the line memo.
-            rngRange = New GrapeCity.Win.ElTabelle.Range(0, intRow + 2, 6, intRow + 2)
+            rngRange = New GrapeCity.Win.ElTabelle.Range(LIST_COL_NO.DETAIL_MEMO, intRow + 2, LIST_COL_NO.DISP_END_COL, intRow + 2)
             eshDetail.Merge(rngRange)
             Dim brdLineBack As New GrapeCity.Win.ElTabelle.BorderLine(Color.LightGray, GrapeCity.Win.ElTabelle.BorderLineStyle.Thick)
             eshDetail.SetBorder(rngRange, brdLineBack, GrapeCity.Win.ElTabelle.Borders.All)
 
             '明細摘要
-            rngRange = New GrapeCity.Win.ElTabelle.Range(0, intRow + 2, 6, intRow + 2)
+            rngRange = New GrapeCity.Win.ElTabelle.Range(LIST_COL_NO.DETAIL_MEMO, intRow + 2, LIST_COL_NO.DISP_END_COL, intRow + 2)
             ' This black bottom border is applied after the gray border on all sides, so it
             ' replaces the gray bottom edge. It marks the end of each three-row block.
             Dim brdLineThin1 As New GrapeCity.Win.ElTabelle.BorderLine(Color.Black, GrapeCity.Win.ElTabelle.BorderLineStyle.Thick)
             eshDetail.SetBorder(rngRange, brdLineThin1, GrapeCity.Win.ElTabelle.Borders.Bottom)
-            eshDetail.Item(0, intRow + 2).Text = stcOutOrdDetail.strDetailMemo
+            eshDetail.Item(LIST_COL_NO.DETAIL_MEMO, intRow + 2).Text = stcOutOrdDetail.strDetailMemo
 
             Dim intHight As Integer
             intRowHight = 0
@@ -152,20 +152,20 @@ Partial Public Class frmREG091 : Inherits frmBase
             Loop
 
             ' The detail cells are display-only, so they cannot be edited in the grid.
-            eshDetail.Item(0, intRow).Enabled = False
-            eshDetail.Item(1, intRow).Enabled = False
-            eshDetail.Item(1, intRow).Enabled = False
-            eshDetail.Item(2, intRow).Enabled = False
-            eshDetail.Item(3, intRow).Enabled = False
-            eshDetail.Item(4, intRow).Enabled = False
-            eshDetail.Item(5, intRow).Enabled = False
+            eshDetail.Item(LIST_COL_NO.MATERIAL_CD, intRow).Enabled = False
+            eshDetail.Item(LIST_COL_NO.MATERIAL_NM, intRow).Enabled = False
+            eshDetail.Item(LIST_COL_NO.MATERIAL_NM, intRow).Enabled = False
+            eshDetail.Item(LIST_COL_NO.DELIVERY_PLACE, intRow).Enabled = False
+            eshDetail.Item(LIST_COL_NO.DELIVERY_DT, intRow).Enabled = False
+            eshDetail.Item(LIST_COL_NO.DELIVERY_MEMO, intRow).Enabled = False
+            eshDetail.Item(LIST_COL_NO.CON_SECTION_NM, intRow).Enabled = False
 
-            eshDetail.Item(0, intRow + 1).Enabled = False
-            eshDetail.Item(3, intRow + 1).Enabled = False
-            eshDetail.Item(4, intRow + 1).Enabled = False
-            eshDetail.Item(5, intRow + 1).Enabled = False
-            eshDetail.Item(6, intRow + 1).Enabled = False
-            eshDetail.Item(0, intRow + 2).Enabled = False
+            eshDetail.Item(LIST_COL_NO.CATALOG, intRow + 1).Enabled = False
+            eshDetail.Item(LIST_COL_NO.QUANTITY, intRow + 1).Enabled = False
+            eshDetail.Item(LIST_COL_NO.UNIT, intRow + 1).Enabled = False
+            eshDetail.Item(LIST_COL_NO.UNIT_PRICE, intRow + 1).Enabled = False
+            eshDetail.Item(LIST_COL_NO.PRICE, intRow + 1).Enabled = False
+            eshDetail.Item(LIST_COL_NO.DETAIL_MEMO, intRow + 2).Enabled = False
 
             If blnRedraw = True Then
                 eshDetail.Redraw = True
@@ -192,7 +192,7 @@ Partial Public Class frmREG091 : Inherits frmBase
                 ReDim rtnOutOrdDetail(0)
                 ' Reads one entry per three-row block, passing the block's first row. With MaxRows
                 ' = 9 it reads rows 0, 3 and 6 and returns three entries.
-                For intLoop As Integer = 0 To eshDetail.MaxRows - 1 Step 3
+                For intLoop As Integer = 0 To eshDetail.MaxRows - 1 Step LIST_COL_NO.DETAIL_ROW_CNT
                     ReDim Preserve rtnOutOrdDetail(intRow)
                     rtnOutOrdDetail(intRow) = P_fncGetOutOrdDetail(intLoop)
                     intRow += 1

@@ -416,62 +416,60 @@ Partial Public Class frmREG091
             ' With blnPriceDisp False no header text or merges are set, but the key columns below
             ' are still hidden.
             If blnPriceDisp = True Then
-                eshDetail.ColumnHeaders.MaxRows = 3
+                eshDetail.ColumnHeaders.MaxRows = LIST_COL_NO.DETAIL_ROW_CNT
                 ' セルの結合
                 With (eshDetail)
                     ' Header merges follow the three-row record: section spans columns 5 to 6 on
                     ' row 0, catalog spans 0 to 2 on row 1, and the memo spans 0 to 6 on row 2.
-                    .ColumnHeaders.Merge(New Range(5, 0, 6, 0, RangeStyle.Rectangular))
-                    .ColumnHeaders.Merge(New Range(0, 1, 2, 1, RangeStyle.Rectangular))
-                    .ColumnHeaders.Merge(New Range(0, 2, 6, 2, RangeStyle.Rectangular))
+                    .ColumnHeaders.Merge(New Range(LIST_COL_NO.CON_SECTION_NM, 0, LIST_COL_NO.CON_SECTION_NM2, 0, RangeStyle.Rectangular))
+                    .ColumnHeaders.Merge(New Range(LIST_COL_NO.CATALOG, 1, LIST_COL_NO.CATALOG3, 1, RangeStyle.Rectangular))
+                    .ColumnHeaders.Merge(New Range(LIST_COL_NO.DETAIL_MEMO, 2, LIST_COL_NO.DISP_END_COL, 2, RangeStyle.Rectangular))
                 End With
                 ' 見出し文字列設定
                 '発注品目
-                eshDetail.ColumnHeaders(0, 0).Value = "発注品目"
+                eshDetail.ColumnHeaders(LIST_COL_NO.MATERIAL_CD, 0).Value = "発注品目"
                 '品目名称
-                eshDetail.ColumnHeaders(1, 0).Value = "品目名称"
+                eshDetail.ColumnHeaders(LIST_COL_NO.MATERIAL_NM, 0).Value = "品目名称"
                 '納入場所
-                eshDetail.ColumnHeaders(2, 0).Value = "納入場所"
+                eshDetail.ColumnHeaders(LIST_COL_NO.DELIVERY_PLACE, 0).Value = "納入場所"
                 '納期
-                eshDetail.ColumnHeaders(3, 0).Value = "納期"
+                eshDetail.ColumnHeaders(LIST_COL_NO.DELIVERY_DT, 0).Value = "納期"
                 '納期メモ
-                eshDetail.ColumnHeaders(4, 0).Value = "納期メモ"
+                eshDetail.ColumnHeaders(LIST_COL_NO.DELIVERY_MEMO, 0).Value = "納期メモ"
                 '消費部門
-                eshDetail.ColumnHeaders(5, 0).Value = "消費部門"
+                eshDetail.ColumnHeaders(LIST_COL_NO.CON_SECTION_NM, 0).Value = "消費部門"
                 '品目内容
-                eshDetail.ColumnHeaders(0, 1).Value = "品目内容"
+                eshDetail.ColumnHeaders(LIST_COL_NO.CATALOG, 1).Value = "品目内容"
                 '数量
-                eshDetail.ColumnHeaders(3, 1).Value = "数量"
+                eshDetail.ColumnHeaders(LIST_COL_NO.QUANTITY, 1).Value = "数量"
                 '単位
-                eshDetail.ColumnHeaders(4, 1).Value = "単位"
+                eshDetail.ColumnHeaders(LIST_COL_NO.UNIT, 1).Value = "単位"
                 '単価
-                eshDetail.ColumnHeaders(5, 1).Value = "単価"
+                eshDetail.ColumnHeaders(LIST_COL_NO.UNIT_PRICE, 1).Value = "単価"
                 '金額
-                eshDetail.ColumnHeaders(6, 1).Value = "金額"
+                eshDetail.ColumnHeaders(LIST_COL_NO.PRICE, 1).Value = "金額"
                 '明細備考
-                eshDetail.ColumnHeaders(0, 2).Value = "明細備考"
+                eshDetail.ColumnHeaders(LIST_COL_NO.DETAIL_MEMO, 2).Value = "明細備考"
             End If
             '明細分類CD
-            eshDetail.Columns(7).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.CLASS_CD).Hidden = True
             '消費部門
-            eshDetail.Columns(8).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.CON_SECTION_CD).Hidden = True
             '明細NO
-            eshDetail.Columns(9).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.OUT_DETAIL_NO).Hidden = True
             '宛先
-            eshDetail.Columns(10).Hidden = True
-            eshDetail.Columns(11).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.ADDRESS_ID).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.ADDRESS_CD).Hidden = True
             '受取
-            eshDetail.Columns(12).Hidden = True
-            eshDetail.Columns(13).Hidden = True
-            eshDetail.Columns(14).Hidden = True
-            eshDetail.Columns(15).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.RECEIVE_DT).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.RECEIVE_KIND_ID).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.RECEIVE_CD).Hidden = True
+            eshDetail.Columns(LIST_COL_NO.RECEIVE_NM).Hidden = True
 
             eshDetail.ScrollBars = ScrollBars.Vertical
 
             eshDetail.ColumnHeaders.AllowResize = False
             objFont = Nothing
-            Dim rngMarge As New Range
-            rngMarge = Nothing
 
             eshDetail.Redraw = True
             P_fncDetailSheetFormat = True
@@ -497,43 +495,43 @@ Partial Public Class frmREG091
             Dim recOutOrdDetail As OutOrdDetail = Nothing
 
             With eshDetail
-                recOutOrdDetail.strMaterialCd = .Item(0, intRow).Text
-                recOutOrdDetail.strMaterialNm = .Item(1, intRow).Text
-                recOutOrdDetail.strDeliveryPlace = .Item(2, intRow).Text
+                recOutOrdDetail.strMaterialCd = .Item(LIST_COL_NO.MATERIAL_CD, intRow).Text
+                recOutOrdDetail.strMaterialNm = .Item(LIST_COL_NO.MATERIAL_NM, intRow).Text
+                recOutOrdDetail.strDeliveryPlace = .Item(LIST_COL_NO.DELIVERY_PLACE, intRow).Text
                 ' An empty delivery date cell yields an empty string rather than the cell text.
-                If IsNothing(.Item(3, intRow).Value) Then
+                If IsNothing(.Item(LIST_COL_NO.DELIVERY_DT, intRow).Value) Then
                     recOutOrdDetail.strDeliveryDt = ""
                 Else
-                    recOutOrdDetail.strDeliveryDt = .Item(3, intRow).Text
+                    recOutOrdDetail.strDeliveryDt = .Item(LIST_COL_NO.DELIVERY_DT, intRow).Text
                 End If
-                recOutOrdDetail.strDeliveryMemo = .Item(4, intRow).Text
+                recOutOrdDetail.strDeliveryMemo = .Item(LIST_COL_NO.DELIVERY_MEMO, intRow).Text
                 ' The section name comes from visible column 5 and its code from hidden column 8.
-                recOutOrdDetail.strConSectionNm = .Item(5, intRow).Text
-                recOutOrdDetail.strClassCd = .Item(7, intRow).Text
-                recOutOrdDetail.strConSectionCd = .Item(8, intRow).Text
+                recOutOrdDetail.strConSectionNm = .Item(LIST_COL_NO.CON_SECTION_NM, intRow).Text
+                recOutOrdDetail.strClassCd = .Item(LIST_COL_NO.CLASS_CD, intRow).Text
+                recOutOrdDetail.strConSectionCd = .Item(LIST_COL_NO.CON_SECTION_CD, intRow).Text
                 ' An empty cell value of Nothing converts to 0 here.
-                recOutOrdDetail.lngOutDetailNo = CLng(.Item(9, intRow).Value)
-                recOutOrdDetail.intAddressId = CInt(.Item(10, intRow).Value)
-                recOutOrdDetail.strAddressCd = .Item(11, intRow).Text
-                If IsDate(.Item(12, intRow).Value) = True Then
-                    recOutOrdDetail.strReceiveDt = CDate(.Item(12, intRow).Text)
+                recOutOrdDetail.lngOutDetailNo = CLng(.Item(LIST_COL_NO.OUT_DETAIL_NO, intRow).Value)
+                recOutOrdDetail.intAddressId = CInt(.Item(LIST_COL_NO.ADDRESS_ID, intRow).Value)
+                recOutOrdDetail.strAddressCd = .Item(LIST_COL_NO.ADDRESS_CD, intRow).Text
+                If IsDate(.Item(LIST_COL_NO.RECEIVE_DT, intRow).Value) = True Then
+                    recOutOrdDetail.strReceiveDt = CDate(.Item(LIST_COL_NO.RECEIVE_DT, intRow).Text)
                 Else
                     recOutOrdDetail.strReceiveDt = ""
                 End If
-                recOutOrdDetail.intReceiveKindId = CInt(.Item(13, intRow).Value)
-                recOutOrdDetail.strReceiveCd = .Item(14, intRow).Text
-                recOutOrdDetail.strReceiveNm = .Item(15, intRow).Text
+                recOutOrdDetail.intReceiveKindId = CInt(.Item(LIST_COL_NO.RECEIVE_KIND_ID, intRow).Value)
+                recOutOrdDetail.strReceiveCd = .Item(LIST_COL_NO.RECEIVE_CD, intRow).Text
+                recOutOrdDetail.strReceiveNm = .Item(LIST_COL_NO.RECEIVE_NM, intRow).Text
                 ' intRow is ByVal, so stepping it here does not move the caller's index.
                 intRow += 1
-                recOutOrdDetail.strCatalog = .Item(0, intRow).Text
+                recOutOrdDetail.strCatalog = .Item(LIST_COL_NO.CATALOG, intRow).Text
                 ' Quantity is read back with CInt, so it must fit the Integer range even though
                 ' loading used CLng.
-                recOutOrdDetail.intQuantity = CInt(.Item(3, intRow).Value)
-                recOutOrdDetail.strUnit = .Item(4, intRow).Text
-                recOutOrdDetail.dblUnitPrice = CDbl(.Item(5, intRow).Value)
-                recOutOrdDetail.lngPrice = CLng(.Item(6, intRow).Value)
+                recOutOrdDetail.intQuantity = CInt(.Item(LIST_COL_NO.QUANTITY, intRow).Value)
+                recOutOrdDetail.strUnit = .Item(LIST_COL_NO.UNIT, intRow).Text
+                recOutOrdDetail.dblUnitPrice = CDbl(.Item(LIST_COL_NO.UNIT_PRICE, intRow).Value)
+                recOutOrdDetail.lngPrice = CLng(.Item(LIST_COL_NO.PRICE, intRow).Value)
                 intRow += 1
-                recOutOrdDetail.strDetailMemo = .Item(0, intRow).Text
+                recOutOrdDetail.strDetailMemo = .Item(LIST_COL_NO.DETAIL_MEMO, intRow).Text
             End With
 
             Return recOutOrdDetail

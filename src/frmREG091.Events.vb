@@ -24,7 +24,7 @@ Partial Public Class frmREG091
             ' Each detail occupies three sheet rows, so the active row is rounded down to the
             ' first row of its block: row 7 gives Fix(7 / 3) * 3 = 6. The same start row is used
             ' to read and to write back.
-            intRowNo = Fix(eshDetail.ActivePosition.Row / 3) * 3
+            intRowNo = Fix(eshDetail.ActivePosition.Row / LIST_COL_NO.DETAIL_ROW_CNT) * LIST_COL_NO.DETAIL_ROW_CNT
             udtWork = P_fncGetOutOrdDetail(intRowNo)
             udtWork.strTradeCd = iedTradeCd.Text
             udtWork.lngSheetMaxRow = eshDetail.MaxRows '[2009.02.17] SeedGrid対応 ADD START
@@ -456,8 +456,8 @@ Partial Public Class frmREG091
             If eshDetail.MaxRows > 0 Then
                 ' When lines exist, a new line takes its address id and receive kind id from
                 ' columns 10 and 13 of sheet row 0, so every line gets the first line's values.
-                udtWork.intAddressId = eshDetail.Item(10, 0).Value
-                udtWork.intReceiveKindId = eshDetail.Item(13, 0).Value
+                udtWork.intAddressId = eshDetail.Item(LIST_COL_NO.ADDRESS_ID, 0).Value
+                udtWork.intReceiveKindId = eshDetail.Item(LIST_COL_NO.RECEIVE_KIND_ID, 0).Value
             End If
 
             udtWork.lngSheetMaxRow = eshDetail.MaxRows '[2009.02.17] SeedGrid対応 ADD START

@@ -25,10 +25,10 @@ Partial Public Class frmREG091
                 '確認メッセージ表示
                 If G_fncMsgBox("削除します。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, My.Application.Info.Title) = MsgBoxResult.Yes Then
                     '現在アクティブのポジションの行番号取得
-                    Dim lngRow As Integer = CType(Fix(eshDetail.ActivePosition.Row / 3) * 3, Integer)
+                    Dim lngRow As Integer = CType(Fix(eshDetail.ActivePosition.Row / LIST_COL_NO.DETAIL_ROW_CNT) * LIST_COL_NO.DETAIL_ROW_CNT, Integer)
 
                     '明細番号が設定されている場合
-                    If eshDetail.Item(9, lngRow).Text <> 0 Then
+                    If eshDetail.Item(LIST_COL_NO.OUT_DETAIL_NO, lngRow).Text <> 0 Then
 
                         '既に削除している場合
                         If P_blnDetailDelFlg Then
@@ -37,7 +37,7 @@ Partial Public Class frmREG091
                         End If
 
                         '削除番号リストに削除した明細番号設定
-                        P_intDelDetailNo(UBound(P_intDelDetailNo)) = CType(eshDetail.Item(9, lngRow).Text, Integer)
+                        P_intDelDetailNo(UBound(P_intDelDetailNo)) = CType(eshDetail.Item(LIST_COL_NO.OUT_DETAIL_NO, lngRow).Text, Integer)
 
                         '明細削除フラグOn
                         P_blnDetailDelFlg = True
@@ -45,7 +45,7 @@ Partial Public Class frmREG091
                     End If
 
                     '現在アクティブの行を削除
-                    eshDetail.RemoveRow(lngRow, 3, False)
+                    eshDetail.RemoveRow(lngRow, LIST_COL_NO.DETAIL_ROW_CNT, False)
                     '明細行がなくなった場合
                     If eshDetail.MaxRows = 0 Then
                         '分類項目を入力可に設定
@@ -140,24 +140,24 @@ Partial Public Class frmREG091
                     Dim dtmDeliveryDt As Date
 
                     '明細行数分ループ
-                    For intCnt = 0 To eshDetail.MaxRows - 1 Step 3
+                    For intCnt = 0 To eshDetail.MaxRows - 1 Step LIST_COL_NO.DETAIL_ROW_CNT
                         '発注分類
-                        If icoClassCd.SelectedItem.Value <> eshDetail.Item(7, intCnt).Value Then
+                        If icoClassCd.SelectedItem.Value <> eshDetail.Item(LIST_COL_NO.CLASS_CD, intCnt).Value Then
                             ' The line number shown is the block's position: row 0 gives 1, row 3
                             ' gives 2. Column 7 of the first row must equal the header category.
-                            G_fncMsgBox((intCnt + 3) / 3 & "件目の分類がが誤っています。" _
+                            G_fncMsgBox((intCnt + LIST_COL_NO.DETAIL_ROW_CNT) / LIST_COL_NO.DETAIL_ROW_CNT & "件目の分類がが誤っています。" _
                                              , MsgBoxStyle.Exclamation _
                                              , My.Application.Info.Title)
                             Exit Sub
                         End If
 
                         ' The delivery date is in column 3 of the block's first row.
-                        dtmDeliveryDt = CType(eshDetail.Item(3, intCnt).Value, Date)
+                        dtmDeliveryDt = CType(eshDetail.Item(LIST_COL_NO.DELIVERY_DT, intCnt).Value, Date)
                         '納期
                         If dtmDeliveryDt.Date < CType(idaOutOrdDt.Value, Date).Date Then
                             ' Only the date parts are compared, so a delivery on the shipment day
                             ' itself passes. Only an earlier day is rejected.
-                            G_fncMsgBox((intCnt + 3) / 3 & "件目の納期の日付が正しくありません。" _
+                            G_fncMsgBox((intCnt + LIST_COL_NO.DETAIL_ROW_CNT) / LIST_COL_NO.DETAIL_ROW_CNT & "件目の納期の日付が正しくありません。" _
                                              , MsgBoxStyle.Exclamation _
                                              , My.Application.Info.Title)
                             Exit Sub
@@ -165,12 +165,12 @@ Partial Public Class frmREG091
 
                         '金額が0円だったら警告
                         If (F_Mode = MODE.REF_INSERT OrElse F_Mode = MODE.UPDATE) _
-                         AndAlso eshDetail.Item(6, intCnt + 1).Value = 0 Then
+                         AndAlso eshDetail.Item(LIST_COL_NO.PRICE, intCnt + 1).Value = 0 Then
                             ' A zero amount, read from column 6 of the block's second row, only
                             ' warns and never stops the save. It is checked only for
                             ' reference-insert and update, and it changes the flag passed to the
                             ' save from 3 to 1.
-                            G_fncMsgBox((intCnt + 3) / 3 & "件目の金額が０になっています。" _
+                            G_fncMsgBox((intCnt + LIST_COL_NO.DETAIL_ROW_CNT) / LIST_COL_NO.DETAIL_ROW_CNT & "件目の金額が０になっています。" _
                                              , MsgBoxStyle.Exclamation _
                                              , My.Application.Info.Title)
                             '印刷確認フラグに保持
@@ -423,10 +423,10 @@ Partial Public Class frmREG091
             With eshDetail
 
                 '明細行数分ループ
-                For lngCnt = 1 To .MaxRows - 1 Step 3
+                For lngCnt = 1 To .MaxRows - 1 Step LIST_COL_NO.DETAIL_ROW_CNT
 
                     '合計金額
-                    lngSumPrice += .Item(6, lngCnt).Value
+                    lngSumPrice += .Item(LIST_COL_NO.PRICE, lngCnt).Value
 
                 Next
 
