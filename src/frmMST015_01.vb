@@ -463,7 +463,7 @@ Public Class frmMST015_01
             eshList.ShortCuts.Add(Keys.Return, shoCol)
 
             'シート内での直接貼り付けの許可
-            eshList.AllowClipboard = CType(1, Boolean)
+            eshList.AllowClipboard = True
 
             'sheet基本色設定
             eshList.MaxColumns = 2

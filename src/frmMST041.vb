@@ -671,7 +671,7 @@ Public Class frmMST041
                 ''必須入力チェック
                 For intColNo = 0 To eshList.MaxColumns - 1
                     ''隠し列ではなく、必須の場合
-                    If CType(eshList.Columns(intColNo), GrapeCity.Win.ElTabelle.Column).Hidden = False AndAlso _
+                    If eshList.Columns(intColNo).Hidden = False AndAlso _
                            G_fncSheetNeedCheck(eshList, eshList(intColNo, intRowNo), eshList.ColumnHeaders(intColNo, 0).Value) = False Then
                         ' Only visible columns are checked, so the hidden name columns never fail
                         ' the required check. On failure the offending cell is made active and the

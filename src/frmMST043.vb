@@ -492,7 +492,7 @@ DISPLAY:
             eshSheet.MaxColumns = 10                                                                            ' 列数
             ' The sheet starts with 50 empty rows; P_fncDisp sets MaxRows to 0 and pads back to
             ' this count.
-            eshSheet.MaxRows = CType(LIST_COL_NO.MAX_ROW, Integer)                                                                             ' 行数
+            eshSheet.MaxRows = LIST_COL_NO.MAX_ROW                                                                             ' 行数
             eshSheet.Font = New Font("ＭＳ ゴシック", 9)                                                        ' フォント
             eshSheet.ForeColor = Color.Black                                                                    ' 文字色
             eshSheet.DisabledForeColor = Color.Black                                                            ' フォーカスアウト時文字色
@@ -617,12 +617,12 @@ DISPLAY:
             Next
 
             '隠し項目削除
-            eshSheet.RemoveColumn(CType(LIST_COL_NO.ID_CD, Integer), False)
+            eshSheet.RemoveColumn(LIST_COL_NO.ID_CD, False)
 
             ' 固定行数保障
-            If eshSheet.MaxRows < CType(LIST_COL_NO.MAX_ROW, Integer) Then
+            If eshSheet.MaxRows < LIST_COL_NO.MAX_ROW Then
 
-                eshSheet.MaxRows = CType(LIST_COL_NO.MAX_ROW, Integer)
+                eshSheet.MaxRows = LIST_COL_NO.MAX_ROW
 
             End If
 

@@ -876,7 +876,7 @@ Partial Class frmREG091_01
 
                     '全クリア
                 Case 2
-                    G_fncClearControl(CType(Me, Control))
+                    G_fncClearControl(Me)
 
             End Select
             ' A value of 0 skips the class handling, which P_fncGetMaterialData relies on after

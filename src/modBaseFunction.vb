@@ -1511,12 +1511,12 @@ Module modBaseFunction
 
             sqlBuf = New StringBuilder
 
-            If Not icoCombo1 Is Nothing Then CType(icoCombo1, GrapeCity.Win.Input.Combo).Items.Clear()
-            If Not icoCombo2 Is Nothing Then CType(icoCombo2, GrapeCity.Win.Input.Combo).Items.Clear()
-            If Not icoCombo3 Is Nothing Then CType(icoCombo3, GrapeCity.Win.Input.Combo).Items.Clear()
-            If Not icoCombo4 Is Nothing Then CType(icoCombo4, GrapeCity.Win.Input.Combo).Items.Clear()
-            If Not icoCombo5 Is Nothing Then CType(icoCombo5, GrapeCity.Win.Input.Combo).Items.Clear()
-            If Not icoCombo6 Is Nothing Then CType(icoCombo6, GrapeCity.Win.Input.Combo).Items.Clear()
+            If Not icoCombo1 Is Nothing Then icoCombo1.Items.Clear()
+            If Not icoCombo2 Is Nothing Then icoCombo2.Items.Clear()
+            If Not icoCombo3 Is Nothing Then icoCombo3.Items.Clear()
+            If Not icoCombo4 Is Nothing Then icoCombo4.Items.Clear()
+            If Not icoCombo5 Is Nothing Then icoCombo5.Items.Clear()
+            If Not icoCombo6 Is Nothing Then icoCombo6.Items.Clear()
 
             If Not icoCombo1 Is Nothing AndAlso blnBlank1 = True Then icoCombo1.SetItem("", -1, "")
             If Not icoCombo2 Is Nothing AndAlso blnBlank2 = True Then icoCombo2.SetItem("", -1, "")
@@ -1644,7 +1644,7 @@ Module modBaseFunction
 
             sqlBuf = New StringBuilder
 
-            If Not objSupEditor1 Is Nothing Then CType(objSupEditor1, GrapeCity.Win.ElTabelle.Editors.SuperiorComboEditor).Items.Clear()
+            If Not objSupEditor1 Is Nothing Then objSupEditor1.Items.Clear()
 
             If Not objSupEditor1 Is Nothing AndAlso blnBlank1 = True Then ISJ.Win.Controls.SheetEx.SetItem(objSupEditor1, "", -1, "")
 
