@@ -665,7 +665,6 @@ Public Class frmMST011
             Me.iedUserNm.Text = G_stcUserInfo.strUserNm
 
 
-            Dim datData As Object = Nothing
             Dim strSql As New System.Text.StringBuilder
 
             strSql.Append(vbNewLine).Append("SELECT")
@@ -714,13 +713,11 @@ Public Class frmMST011
                 End If
             End Using
 
-            datData = Nothing
 
             ' The sheet is emptied before loading so old rows never mix with the rows read, which
             ' come in START_DT order.
             Me.eshList.MaxRows = 0
             Me.eshList.DataSource = Nothing
-            Dim strSheetData As Object = Nothing
 
             strSql = New System.Text.StringBuilder
             strSql.Append(vbNewLine).Append("SELECT")
@@ -735,7 +732,6 @@ Public Class frmMST011
             End If
             '-----------------------------------------------
 
-            strSheetData = Nothing
 
             P_blnChangeFlg = False
 
@@ -788,7 +784,6 @@ Public Class frmMST011
 
             'SQL文設定
             '-----------------------------------------------
-            Dim datData As Object = Nothing
             Dim strSQL As New System.Text.StringBuilder
 
             strSQL.Append(vbNewLine).Append("INSERT INTO BMT011")
@@ -872,9 +867,7 @@ Public Class frmMST011
 
             G_objDbClient.ExecuteNonQuery(strSQL.ToString())
 
-            datData = Nothing
 
-            Dim datUpdtUser As Object = Nothing
 
             strSQL = New System.Text.StringBuilder
             strSQL.Remove(0, strSQL.Length)
@@ -889,9 +882,7 @@ Public Class frmMST011
 
             G_objDbClient.ExecuteNonQuery(strSQL.ToString())
 
-            datUpdtUser = Nothing
 
-            Dim strSheetData As Object = Nothing
 
             strSQL = New System.Text.StringBuilder
 
@@ -929,7 +920,6 @@ Public Class frmMST011
 
             Next
 
-            strSheetData = Nothing
 
         Catch exExcept As Exception
             Throw

@@ -151,7 +151,7 @@ Partial Public Class frmREG091
         End Try
     End Sub
 
-    Private Sub iedSalesUserCd_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles iedTradeCd.Validating, iedStaffCd.Validating, iedIndustryCd.Validating
+    Private Sub SearchCd_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles iedTradeCd.Validating, iedStaffCd.Validating, iedIndustryCd.Validating
         Dim strWork As String
 
         Try

@@ -352,7 +352,7 @@ Partial Class frmREG091_01
     '******************************************************************************
     '・機能：コード入力時に名称を取得する
     '******************************************************************************
-    Private Sub iedSalesUserCd_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles iedMaterialCd.Validating, iedConSectionCd.Validating
+    Private Sub SearchCd_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles iedMaterialCd.Validating, iedConSectionCd.Validating
 
         Dim strName As String = ""
         Try
@@ -512,7 +512,6 @@ Partial Class frmREG091_01
             '丸め区分
             Dim bytTaxRound As Byte             '形式区分マスタの設定値(TAX_ROUND)
             Dim decTranAmount As Decimal = 0  '取引金額
-            Dim decTaxAmount As Decimal = 0   '消費税金額
             Dim strBuffer As String
 
             ' The trade's own rounding rule applies only when its tax flag is 0. Any other flag,
