@@ -104,11 +104,11 @@ Public Class frmINP009
             ' blnFlg is always True, so each test passes only when sender is that button. A sender
             ' matching none leaves intId, the current master, unchanged.
             If blnFlg = sender.Equals(btnProcMst004) Then
-                P_stcReturn.intId = CInt(MASTER_NO.Mst004_Client)
+                P_stcReturn.intId = CInt(MASTER_NO.TRADE)
             ElseIf blnFlg = sender.Equals(btnProcMst011) Then
-                P_stcReturn.intId = CInt(MASTER_NO.Mst011_Shop)
+                P_stcReturn.intId = CInt(MASTER_NO.COMPANY)
             ElseIf blnFlg = sender.Equals(btnProcMst043) Then
-                P_stcReturn.intId = CInt(MASTER_NO.Mst043_Address)
+                P_stcReturn.intId = CInt(MASTER_NO.ID_CD)
             End If
 
             '画面クリア
@@ -168,7 +168,7 @@ Public Class frmINP009
 
 
                 '住所録時はシステム管理者の住所録とする
-                If P_stcReturn.intId = MASTER_NO.Mst043_Address Then
+                If P_stcReturn.intId = MASTER_NO.ID_CD Then
                     ' Address-book rows are limited to those whose CODE equals the logged-in
                     ' user's code.
                     oSql.Append(strWhere).Append(" CODE = ").Append(ToSql(G_stcUserInfo.strUserCd))
@@ -244,7 +244,7 @@ Public Class frmINP009
             ' Only the address book has an editor here. For any other master this button does
             ' nothing.
             Select Case intId
-                Case MASTER_NO.Mst043_Address
+                Case MASTER_NO.ID_CD
                     oForm = New frmMST043()
 
                     Using oForm
@@ -318,7 +318,7 @@ Public Class frmINP009
             ' master id as given.
             If intId = 0 Then
                 '初期値は仕入先
-                P_stcReturn.intId = CInt(MASTER_NO.Mst004_Client)
+                P_stcReturn.intId = CInt(MASTER_NO.TRADE)
             Else
                 '処理
                 P_stcReturn.intId = intId
@@ -387,11 +387,11 @@ Public Class frmINP009
             Me.btnMST.Enabled = False
 
             Select Case P_stcReturn.intId
-                Case MASTER_NO.Mst004_Client
+                Case MASTER_NO.TRADE
                     Call G_fncButtonFocus(Me, btnProcMst004)
-                Case MASTER_NO.Mst011_Shop
+                Case MASTER_NO.COMPANY
                     Call G_fncButtonFocus(Me, btnProcMst011)
-                Case MASTER_NO.Mst043_Address
+                Case MASTER_NO.ID_CD
                     Call G_fncButtonFocus(Me, btnProcMst043)
                     Me.btnMST.Enabled = True
             End Select

@@ -160,7 +160,5 @@ Public Module modBaseConstant
         MATERIAL = 41  ' 材料費マスタ番号
         ID_CD = 43
         INDUSTRY = 44
-        SUPPLIER = TRADE : KIND = CODE : ADDRESS = ID_CD
-        Mst004_Client = TRADE : Mst011_Shop = COMPANY : Mst043_Address = ID_CD
     End Enum
 End Module

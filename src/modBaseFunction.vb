@@ -1183,7 +1183,7 @@ Module modBaseFunction
                         .strMasterName = "部門"
                         strCd = "SECTION"
 
-                    Case MASTER_NO.SUPPLIER
+                    Case MASTER_NO.TRADE
                         .strMasterName = "仕入先"
                         strCd = "TRADE"
 
@@ -1193,7 +1193,7 @@ Module modBaseFunction
                         .strNameNm = "会社名"
                         strCd = "COMPANY"
 
-                    Case MASTER_NO.KIND
+                    Case MASTER_NO.CODE
                         .strMasterName = "コード"
                         .strCodeNm = "種別コード"
                         .strNameNm = "種別名"
@@ -1218,13 +1218,13 @@ Module modBaseFunction
                         ' BMT015, matched on class code.
                         .strDefWhere = " BMT015.KIND_CD = 'CLASS' AND BMT015.CODE = BMT041.CLASS_CD "
 
-                    Case MASTER_NO.ADDRESS
+                    Case MASTER_NO.ID_CD
                         .strMasterName = "住所録"
                         .strCodeNm = "連番"
                         .strNameNm = "名称"
                         .strCodeColNm = "ID_CD"
                         .strNameColNm = "ID_NAME"
-                        ' ADDRESS sets blnDelFlg False, so name lookups on it add no DEL_FLG
+                        ' The address book sets blnDelFlg False, so name lookups on it add no DEL_FLG
                         ' filter.
                         .blnDelFlg = False
 
