@@ -121,8 +121,6 @@ Public Module modBaseConstant
         ROUND = 5   ' 四捨五入
         CEIL = 1    ' 切り上げ
         FLOOR = 3   ' 切り捨て
-        ROUND_UP = CEIL
-        ROUND_DOWN = FLOOR
     End Enum
 
     ' コードの桁数

@@ -922,8 +922,8 @@ Module modBaseFunction
     End Function
 
     ''' <summary>
-    ''' Amount is quantity times unit price, rounded at intPos and then clamped. ROUND_UP uses
-    ''' DecCeil, ROUND_DOWN uses DecFloor, and any other bytTaxRound uses DecRound. A unit price of
+    ''' Amount is quantity times unit price, rounded at intPos and then clamped. CEIL uses
+    ''' DecCeil, FLOOR uses DecFloor, and any other bytTaxRound uses DecRound. A unit price of
     ''' 0 returns 0 without rounding but still passes through the clamps below.
     ''' </summary>
     Public Function G_fncSumCalc(ByRef lngQuantityValue As Long, _
@@ -962,10 +962,10 @@ Module modBaseFunction
                 ' bytTaxRound is applied to the formula result.
                 If Not strPriceCalcStr = "" Then
                     Select Case bytTaxRound
-                        Case TAX_ROUND.ROUND_UP
+                        Case TAX_ROUND.CEIL
                             G_fncSumCalc = ISJ.Common.Utility.UtilNumber.DecCeil(G_fncCalcFormula(strPriceCalcStr, strA, strB, strC, strD, strE, strF, _
                                                                                     lngQuantity.ToString(), dblUnitPrice.ToString()), intPos)
-                        Case TAX_ROUND.ROUND_DOWN
+                        Case TAX_ROUND.FLOOR
                             G_fncSumCalc = ISJ.Common.Utility.UtilNumber.DecFloor(G_fncCalcFormula(strPriceCalcStr, strA, strB, strC, strD, strE, strF, _
                                                                                  lngQuantity.ToString(), dblUnitPrice.ToString()), intPos)
                         Case Else
@@ -974,9 +974,9 @@ Module modBaseFunction
                     End Select
                 Else
                     Select Case bytTaxRound
-                        Case TAX_ROUND.ROUND_UP
+                        Case TAX_ROUND.CEIL
                             G_fncSumCalc = ISJ.Common.Utility.UtilNumber.DecCeil(ISJ.Common.Utility.UtilNumber.ToDouble(lngQuantity) * dblUnitPrice, intPos)
-                        Case TAX_ROUND.ROUND_DOWN
+                        Case TAX_ROUND.FLOOR
                             G_fncSumCalc = ISJ.Common.Utility.UtilNumber.DecFloor(ISJ.Common.Utility.UtilNumber.ToDouble(lngQuantity) * dblUnitPrice, intPos)
                         Case Else
                             G_fncSumCalc = ISJ.Common.Utility.UtilNumber.DecRound(ISJ.Common.Utility.UtilNumber.ToDouble(lngQuantity) * dblUnitPrice, intPos)
